@@ -45,6 +45,9 @@ Public Class Form1
         TextBoxArray = New Windows.Forms.Control() {Me.TextBox4, Me.TextBox5, Me.TextBox6, Me.TextBox7}
 
         Progress = 144
+        Formato.Alignment = StringAlignment.Center : Formato.LineAlignment = StringAlignment.Center
+        FormatD.Alignment = StringAlignment.Far : FormatD.LineAlignment = StringAlignment.Center
+        FormatI.Alignment = StringAlignment.Near : FormatI.LineAlignment = StringAlignment.Center
         Me.BtnNuevo_Click(sender, e)
     End Sub
 

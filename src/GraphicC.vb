@@ -1,11 +1,27 @@
 Module GraphicC
     Dim g As Graphics
     Dim Rect1, Rect2, Rect3, Rect4, Rect5, Rect6, Rect7, Rect8, Rect9, Rect10, Rect11, Rect12, Rect13, Rect14 As RectangleF
-    Dim FormatI As StringFormat
+    Dim FormatI As New StringFormat
 
     Sub DrawMe()
 
         Dim vertemp As Boolean = True
+
+        ' K and its subscript, then the fractions over and under the line at y 26 and the result.
+        Rect1 = New RectangleF(4, 16, 12, 20)
+        Rect2 = New RectangleF(13, 24, 22, 16)
+        Rect3 = New RectangleF(34, 16, 13, 20)
+        Rect4 = New RectangleF(119, 16, 13, 20)
+        Rect5 = New RectangleF(89, 16, 13, 20)
+        Rect6 = New RectangleF(67, 12, 10, 20)
+        Rect7 = New RectangleF(131, 16, 58, 20)
+        Rect8 = New RectangleF(101, 16, 58, 20)
+        Rect9 = New RectangleF(47, 9, 20, 16)
+        Rect10 = New RectangleF(47, 27, 20, 16)
+        Rect11 = New RectangleF(77, 9, 40, 16)
+        Rect12 = New RectangleF(77, 27, 40, 16)
+        Rect13 = New RectangleF(47, 9, 40, 16)
+        Rect14 = New RectangleF(47, 27, 40, 16)
 
         FormatI.Alignment = StringAlignment.Near
         FormatI.LineAlignment = StringAlignment.Center

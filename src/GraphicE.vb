@@ -28,6 +28,16 @@ Module GraphicE
         Dim VIzq As Boolean = True
         Dim VDer As Boolean = True
 
+        ' Tile cells: the two end shares beside the gray lines of a span tile, the texts over and
+        ' under its line, and the share and text of a cantilever tile.
+        Rect1 = New RectangleF(0, 0, 50, 40)
+        Rect2 = New RectangleF(200, 0, 50, 40)
+        Rect3 = New RectangleF(50, 0, 150, 20)
+        Rect4 = New RectangleF(50, 20, 150, 20)
+        Rect5 = New RectangleF(100, 0, 50, 40)
+        Rect6 = New RectangleF(0, 0, 100, 40)
+        Rect7 = New RectangleF(50, 0, 100, 40)
+
         ' Each span is a 250 px column. A cantilever gets its own 150 px column only when there is
         ' more than one span; with a single span its loads are drawn as extra rows under the span.
         GraphicWidth = Tramos * 250 + 1

@@ -31,8 +31,8 @@ Module GraphicF
                     End If
                 End If
             Else
-                Spr(j)(0).v = R(j)
-                VCortante = R(j)
+                Spr(j)(0).v = Module1.R(j)
+                VCortante = Module1.R(j)
             End If
             'cortantes a la izquierda del punto
             For k = 1 To Sp(j).GetUpperBound(0)
@@ -103,9 +103,9 @@ Module GraphicF
             Spr(j)(r).a = Lo(j)
 
             If j = 0 Then
-                Spr(j)(r).v = -R(0)
+                Spr(j)(r).v = -Module1.R(0)
             Else
-                Spr(j)(r).v = -R(j + 10)
+                Spr(j)(r).v = -Module1.R(j + 10)
             End If
         Next
         'tramo 10-11
@@ -191,7 +191,7 @@ Module GraphicF
             r = r + 1
             ReDim Preserve Spr(j)(r)
             Spr(j)(r).a = 0
-            Spr(j)(r).v = R(21)
+            Spr(j)(r).v = Module1.R(21)
         End If
         Dim V0 As Decimal
         Dim XB As Decimal

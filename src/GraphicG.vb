@@ -223,6 +223,11 @@ Module GraphicG
         End If
     End Sub
 
+    '// Posición calculada por Escale: P(0) es el extremo izquierdo, P(1) a P(Tramos + 1) los apoyos y P(12) el extremo derecho.
+    Public Function Apoyo(ByVal i As Integer) As Integer
+        Return P(i)
+    End Function
+
     '// Calcula las posiciones de los apoyos y el tamaño de la imagen, segun va cambiando el tamaño de la viga.
     Public Sub Escale()
         Dim VnoNulo As Boolean = True
