@@ -634,9 +634,9 @@ Public Class Form1
                 Archivo = Archivo.Remove(Archivo.LastIndexOf("."), Len(Archivo) - Archivo.LastIndexOf("."))
             End If
 
-            Me.Text = Archivo.Remove(0, Archivo.LastIndexOf("\") + 1) & " - CrossMatter"
+            Me.Text = Archivo.Remove(0, Archivo.LastIndexOf(Path.DirectorySeparatorChar) + 1) & " - CrossMatter"
 
-            Archivo = Filename.Substring(0, Filename.LastIndexOf("\"))
+            Archivo = Filename.Substring(0, Filename.LastIndexOf(Path.DirectorySeparatorChar))
             If selector = 1 Then dirOpen = Archivo Else : dirSave = Archivo
             Dim swr2 As New StreamWriter(CrossMatter.SettingsFile)
             swr2.Write(dirOpen & vbCrLf & dirSave & vbCrLf & BackUp)

@@ -507,7 +507,7 @@ eti:            Next
             SaveGraphic(PictureBox6, 10, 10, Dir, i + 1, Formato)
             'guarda ruta
 
-            Dir = Dir.Substring(0, Dir.LastIndexOf("\"))
+            Dir = Dir.Substring(0, Dir.LastIndexOf(Path.DirectorySeparatorChar))
             Dim Sw As StreamWriter = New StreamWriter(SettingsFile)
             Try
                 Sw.Write(At & vbCrLf & Ab & vbCrLf & Dir)
