@@ -153,7 +153,7 @@ Public Class Tabla
                 If E.Name.Chars(0) = "P" Then
                     Ii = SelTramo.Controls.IndexOf(E)
                     Do While SelTramo.Controls(Ii).Name.Chars(0) = "P"
-                        SelTramo.Controls.Add(SelTramo.Controls(Ii))
+                        SelTramo.Controls(Ii).SendToBack()
                     Loop
                     Exit For
                 End If
