@@ -22,15 +22,16 @@ Module GraphicA
             If X = 11 And Not VDerecho Then Exit For
 
             ' Positions on every part run from its left end, so a load stands at P(X) + a · EscL.
-            For i = 1 To Tr(X).i1.GetUpperBound(0)
-                AddCarga(Cargas, X, Tr(X).i1(i).a, Tr(X).i1(i).a, Tr(X).i1(i).v)
-            Next
+            ' Point loads come last, so that their arrows are drawn over the blocks.
             AddCarga(Cargas, X, 0, Lo(X), Tr(X).i2.v)
             AddCarga(Cargas, X, 0, Tr(X).i3.a, Tr(X).i3.v)
             For i = 1 To Tr(X).i4.GetUpperBound(0)
                 AddCarga(Cargas, X, Tr(X).i4(i).a, Tr(X).i4(i).b, Tr(X).i4(i).v)
             Next
             AddCarga(Cargas, X, Tr(X).i5.a, Lo(X), Tr(X).i5.v)
+            For i = 1 To Tr(X).i1.GetUpperBound(0)
+                AddCarga(Cargas, X, Tr(X).i1(i).a, Tr(X).i1(i).a, Tr(X).i1(i).v)
+            Next
 
             n = Vanos.GetUpperBound(0) + 1
             ReDim Preserve Vanos(n)
