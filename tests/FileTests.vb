@@ -8,6 +8,9 @@ Public Class FileTests
     Private Shared Function Folder() As String
         Dim d = Path.Combine(Path.GetTempPath(), "crossmatter-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(d)
+        ' The dialogs open in this empty folder: Mono's file dialog can hang while it makes
+        ' thumbnails of the pictures in a folder.
+        File.WriteAllText(SettingsFile, d & vbCrLf & d & vbCrLf & d)
         Return d
     End Function
 

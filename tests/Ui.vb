@@ -71,13 +71,16 @@ Module Dialogs
     Public Sub Answer(ByVal fileName As String, Optional ByVal typeIndex As Integer = -1)
         Caption = Nothing
         If Not Ticker Is Nothing Then Ticker.Stop()
-        Dim answered As Boolean
+        Dim answered, seen As Boolean
         Ticker = New Timer With {.Interval = 100}
         AddHandler Ticker.Tick, Sub()
                                For Each fm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                    Dim buttons = fm.Controls.OfType(Of Button)()
                                    If fm.GetType().Name = "DialogForm" And Not answered Then
-                                       answered = True
+                                       ' Answered a tick after it shows, once it has listed its folder.
+                                       answered = seen
+                                       seen = True
+                                       If Not answered Then Continue For
                                        Dim boxes = fm.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox))
                                        Dim kind = boxes.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList)
                                        If typeIndex >= 0 Then kind.SelectedIndex = typeIndex
