@@ -166,13 +166,13 @@ Public Class Form1
 
             ' Counts the Q and P loads on the span being removed, so that later loads can be
             ' renumbered without gaps.
-            For Each SelItem In SelTramo.Controls()
+            For Each SelItem In Tabla1.Controls(count + 1).Controls()
                 If SelItem.Name.Chars(0) = "Q" Then cQ += 1 Else : cP += 1
             Next
 
             If count < 9 Then
-                SelTramo.Controls.Clear()
-                For x = count + 1 To Tramos
+                Tabla1.Controls(count + 1).Controls.Clear()
+                For x = count + 1 To Tramos - 1
                     Dim Tramo As Group = Tabla1.Controls(x)
                     Dim SigTramo As Group = Tabla1.Controls(x + 1)
                     Tramo.Height = SigTramo.Height

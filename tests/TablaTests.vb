@@ -170,6 +170,25 @@ Public Class TablaTests
     End Sub
 
     <Fact>
+    Public Sub EliminarTramoKeepsTheCantileverLoads()
+        Dim f = Start()
+        f.ComboBox1.SelectedIndex = 9
+        f.CheckBox1.Checked = True
+        f.CheckBox2.Checked = True
+        AddLoad(f, f.Tabla1.Pti, 2)
+        AddLoad(f, f.Tabla1.Pt0, 2)
+        AddLoad(f, f.Tabla1.Ptd, 2)
+        ' Span 1 stays selected in the list while the left cantilever is selected in the table.
+        f.ListBox1.SelectedIndex = 0
+        ClickOn(f.Tabla1.Pti)
+        f.BtnEliminarTramo.PerformClick()
+        Assert.Equal(9, Tramos)
+        Assert.Equal("Q1:2", Names(f.Tabla1.Pti))
+        Assert.Equal("", Names(f.Tabla1.Pt0))
+        Assert.Equal("Q2:2", Names(f.Tabla1.Ptd))
+    End Sub
+
+    <Fact>
     Public Sub TableScrollsOnceTallerThanItsPanel()
         Dim f = Start()
         Spans(f, "1")
