@@ -28,7 +28,9 @@ Public Class Group
         Dim Rect As New RectangleF(0, 0, 58, Me.Height - 1)
         ' The selected span shows its name white on the highlight colour.
         If Selected Then
-            e.Graphics.FillRectangle(New SolidBrush(HighlightColor), Rect)
+            Using Fondo As New SolidBrush(HighlightColor)
+                e.Graphics.FillRectangle(Fondo, Rect)
+            End Using
             e.Graphics.DrawString(Me.Text, Font4, WhiteBrush, Rect, Formato)
         Else
             e.Graphics.DrawString(Me.Text, Font4, BlackBrush, Rect, Formato)
