@@ -105,11 +105,10 @@ Public Class Form1
                 Beep()
             End If
 
-            ' A period is swallowed and resent as a comma, so the comma is the only decimal
-            ' separator that reaches the text.
+            ' A period is turned into a comma, so the comma is the only decimal separator that
+            ' reaches the text.
             If CStr(e.KeyChar) = "." Then
-                e.Handled = True
-                SendKeys.Send(",")
+                e.KeyChar = ","
             End If
 
             ' A second comma is refused, unless the selection it would replace already holds the
@@ -668,8 +667,7 @@ ErrorHandler:
             End If
 
             If CStr(e.KeyChar) = "." Then
-                e.Handled = True
-                SendKeys.Send(",")
+                e.KeyChar = ","
             End If
 
             If InStr(sender.SelectedText, ",") = 0 And CStr(e.KeyChar) = "," And InStr(sender.Text, ",") > 0 Then

@@ -415,9 +415,8 @@ eti:            Next
         End If
         'permite meter coma
         If e.KeyChar = "." Then
-            e.Handled = True
-            ' A typed point is swallowed and sent again as a comma.
-            System.Windows.Forms.SendKeys.Send(",")
+            ' A typed point is turned into a comma.
+            e.KeyChar = ","
         End If
 
         'no admite 2 comas

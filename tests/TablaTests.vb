@@ -87,6 +87,21 @@ Public Class TablaTests
     End Sub
 
     <Fact>
+    Public Sub TypedPeriodBecomesTheOnlyComma()
+        Dim f = Start()
+        f.TextBox1.Text = "2"
+        Dim period As New KeyPressEventArgs("."c)
+        Raise(f.TextBox1, "OnKeyPress", period)
+        Assert.Equal(","c, period.KeyChar)
+        Assert.False(period.Handled)
+
+        f.TextBox1.Text = "2,5"
+        period = New KeyPressEventArgs("."c)
+        Raise(f.TextBox1, "OnKeyPress", period)
+        Assert.True(period.Handled)
+    End Sub
+
+    <Fact>
     Public Sub EliminarRenumbersLoadsThenRemovesTheEmptySpan()
         Dim f = Start()
         Spans(f, "3", "4")
