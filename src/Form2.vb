@@ -41,8 +41,8 @@ Public Class Form2
         SetCargas()
         AddSubPoints()
 
+        GraphicB.DrawMe()
         If Tramos > 1 Then
-            GraphicB.DrawMe()
             GraphicC.DrawMe()
             GraphicD.DrawMe()
         End If

@@ -2,7 +2,8 @@ Option Strict Off
 Option Explicit On
 ''' <summary>
 ''' Resumen: the results of the beam on screen, as Form2's Load computed them. Supports with their
-''' total reactions and moments as GraphicE writes them, and spans with their length and Xm.
+''' total reactions and moments as GraphicE writes them (a cantilever's moment on one span too), and
+''' spans with their length and Xm.
 ''' </summary>
 Public Class Form3
 
@@ -19,11 +20,11 @@ Public Class Form3
             Momento = 0
             If k = 1 Then
                 Reaccion = R(0) + R(1)
-                ' Balanced moments exist only with more than one span, as GraphicE writes them.
-                If VIzquierdo And Tramos > 1 Then Momento = -Mn(0)
+                ' A cantilever's moment stands at its support whatever the number of spans.
+                If VIzquierdo Then Momento = -Mn(0)
             ElseIf k = Tramos + 1 Then
                 Reaccion = R(Tramos + 10) + R(21)
-                If VDerecho And Tramos > 1 Then Momento = Mn(21)
+                If VDerecho Then Momento = Mn(21)
             Else
                 Reaccion = R(k + 9) + R(k)
                 Momento = -MnF(k - 2)

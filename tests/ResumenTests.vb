@@ -33,4 +33,16 @@ Public Class ResumenTests
         Assert.False(FormResumen.Visible)
     End Sub
 
+    <Fact>
+    Public Sub ResumenShowsTheCantileverMomentOnOneSpan()
+        Dim f = Start()
+        Spans(f, "4")
+        f.CheckBox1.Checked = True
+        AddLoad(f, f.Tabla1.Pti, 1)
+        Type(f.TextBox4, "2")
+        Type(f.TextBox5, "0")
+        Siguiente(f).BtnResumen.PerformClick()
+        Assert.Equal("A 2,5 t 2 tm | B -0,5 t 0 tm", Rows(FormResumen.ListView1))
+    End Sub
+
 End Class
