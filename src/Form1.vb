@@ -166,7 +166,7 @@ Public Class Form1
             ' Counts the Q and P loads on the span being removed, so that later loads can be
             ' renumbered without gaps.
             For Each SelItem In Tabla1.Controls(count + 1).Controls()
-                If SelItem.Name.Chars(0) = "Q" Then cQ += 1 Else : cP += 1
+                If SelItem.Name.Chars(0) = "Q" Then cQ += 1 Else cP += 1
             Next
 
             If count < 9 Then
@@ -411,10 +411,11 @@ Public Class Form1
     End Sub
 
     Private Sub BtnEliminarCarga_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnEliminarCarga.Click
-        ' With no loads on the selected span, Eliminar removes the span itself.
+        ' With no loads on the selected span, Eliminar removes the span itself; an empty
+        ' cantilever is left as it is.
         If SelTramo.Controls.Count > 0 Then
             Tabla1.DeleteSelectedItem()
-        Else
+        ElseIf SelTramo.TabIndex <> 0 And SelTramo.TabIndex <> 11 Then
 
             BtnEliminarTramo_Click(sender, e)
         End If

@@ -96,6 +96,9 @@ Public Class Tabla
             Else
                 SelectItem(SelTramo.Controls(k))
             End If
+        Else
+            ' The group is empty now, so no load stays selected.
+            SelectItem(ItemNull)
         End If
     End Sub
 

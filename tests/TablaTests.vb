@@ -116,6 +116,7 @@ Public Class TablaTests
 
         f.BtnEliminarCarga.PerformClick()
         Assert.Equal("Q1:2", Names(f.Tabla1.Pt1))
+        Assert.Same(ItemNull, SelItem)
         f.BtnEliminarCarga.PerformClick()
         Assert.Equal(1, Tramos)
         Assert.Equal(4D, Lo(1))
@@ -190,8 +191,12 @@ Public Class TablaTests
         f.ComboBox1.SelectedIndex = 9
         f.CheckBox1.Checked = True
         f.CheckBox2.Checked = True
+        ' Eliminar on the empty right cantilever removes no span.
+        f.BtnEliminarCarga.PerformClick()
+        Assert.Equal(10, Tramos)
         AddLoad(f, f.Tabla1.Pti, 2)
         AddLoad(f, f.Tabla1.Pt0, 2)
+        AddLoad(f, f.Tabla1.Pt1, 0)
         AddLoad(f, f.Tabla1.Ptd, 2)
         ' Span 1 stays selected in the list while the left cantilever is selected in the table.
         f.ListBox1.SelectedIndex = 0
@@ -199,7 +204,7 @@ Public Class TablaTests
         f.BtnEliminarTramo.PerformClick()
         Assert.Equal(9, Tramos)
         Assert.Equal("Q1:2", Names(f.Tabla1.Pti))
-        Assert.Equal("", Names(f.Tabla1.Pt0))
+        Assert.Equal("P1:0", Names(f.Tabla1.Pt0))
         Assert.Equal("Q2:2", Names(f.Tabla1.Ptd))
     End Sub
 
