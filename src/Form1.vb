@@ -767,7 +767,7 @@ ErrorHandler:
                     End If
                     SelItem.cValue = tLength - SelItem.aValue - SelItem.bValue
                 Else
-                    If SelItem.cValue + 0.03 > tLength Then
+                    If SelItem.bValue + SelItem.cValue + 0.03 > tLength Then
                         SelItem.bValue = 0.01
                         SelItem.cValue = tLength - 0.02
                     End If

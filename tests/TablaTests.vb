@@ -79,6 +79,9 @@ Public Class TablaTests
         Assert.Equal({4.98D, 0.01D, 0.01D}, {SelItem.aValue, SelItem.bValue, SelItem.cValue})
         Type(f.TextBox7, "2")
         Assert.Equal({2.99D, 0.01D, 2D}, {SelItem.aValue, SelItem.bValue, SelItem.cValue})
+        Type(f.TextBox6, "1")
+        Type(f.TextBox7, "4,5")
+        Assert.Equal({0.01D, 0.01D, 4.98D}, {SelItem.aValue, SelItem.bValue, SelItem.cValue})
 
         ' A shorter span clamps its loads again.
         Type(f.TextBox1, "2")
