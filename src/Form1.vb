@@ -888,7 +888,7 @@ ErrorHandler:
         If CargaCopyVValue = vbEmpty Then Exit Sub
         Tabla1.AddItem(CargaIndexCopy)
         SelItem.vValue = CargaCopyVValue
-        If CargaIndexCopy <> 0 Or CargaIndexCopy <> 2 Then
+        If CargaIndexCopy <> 0 And CargaIndexCopy <> 2 Then
             SelItem.aValue = CargaCopyAValue
             If CargaIndexCopy = 1 Then
                 Select Case SelTramo.TabIndex
@@ -911,7 +911,7 @@ ErrorHandler:
 
         CargaIndexCopy = SelItem.CargaIndex
         CargaCopyVValue = SelItem.vValue
-        If CargaIndexCopy <> 0 Or CargaIndexCopy <> 2 Then
+        If CargaIndexCopy <> 0 And CargaIndexCopy <> 2 Then
             CargaCopyAValue = SelItem.aValue
             If CargaIndexCopy = 4 Then
                 CargaCopyBValue = SelItem.bValue
