@@ -429,8 +429,9 @@ Public Class Form1
 
     Private Sub BtnAbrirBtnGuardar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnGuardar.Click, BtnAbrir.Click
         Dim VerdaderoP As Boolean = True
-        ' Any runtime error in either branch, including reading past the end of the text, resets
-        ' to a new beam and shows the invalid-document message.
+        ' A runtime error while reading the chosen file, including reading past the end of the
+        ' text, resets to a new beam and shows the invalid-document message. Any other error, in
+        ' a save or before the file is read, keeps the beam.
         On Error GoTo ErrorHandler
         Dim aux, selector, x, CargaIndex As Integer
         Dim Filename, Str, Archivo As String
@@ -645,6 +646,11 @@ Public Class Form1
         Exit Sub
 
 ErrorHandler:
+        If Not srr Is Nothing Then srr.Close()
+        If sender Is BtnGuardar Or Filename Is Nothing Then
+            MsgBox("No se pudo " & LCase(sender.Text) & " el archivo", MsgBoxStyle.Exclamation, "Error")
+            Exit Sub
+        End If
         BtnNuevo_Click(sender, e)
 
         MsgBox("El archivo que intenta abrir no es un documento valido", MsgBoxStyle.Exclamation, "Error")

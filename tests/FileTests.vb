@@ -77,6 +77,25 @@ Public Class FileTests
         Assert.Equal("Nuevo 1 - CrossMatter", f.Text)
     End Sub
 
+    <Fact>
+    Public Sub WithoutTheSettingsFileGuardarAndAbrirKeepTheBeam()
+        Dim f = Start()
+        Spans(f, "3", "4")
+        File.Delete(SettingsFile)
+        Try
+            Answer(Nothing)
+            f.BtnGuardar.PerformClick()
+            Assert.Equal("Error", Caption)
+            Answer(Nothing)
+            f.BtnAbrir.PerformClick()
+            Assert.Equal("Error", Caption)
+            Assert.Equal({3D, 4D}, {Lo(1), Lo(2)})
+            Assert.Equal(2, Tramos)
+        Finally
+            Folder()
+        End Try
+    End Sub
+
     <Theory>
     <InlineData(2, 7)>
     <InlineData(1, 4)>
