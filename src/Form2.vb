@@ -525,6 +525,7 @@ eti:            Next
         'Dibujamos la imagen en el objeto Graphic
         Gr.DrawImage(p.Image, CInt(w / 2), CInt(h / 2))
         Bm.Save(s & " - " & n.ToString & "." & f.ToString, f)
+        Gr.Dispose() : Bm.Dispose()
     End Sub
 
 

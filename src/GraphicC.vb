@@ -69,6 +69,7 @@ Module GraphicC
         g.DrawRectangle(BlackPen, 0, 0, W - 1, 52)
 
         NewImage.MakeTransparent(WhiteColor)
+        g.Dispose()
         FormResultados.PictureBox4.Image = NewImage
 
     End Sub
@@ -97,6 +98,7 @@ Module GraphicC
         Dim K As Decimal = Format(CDec(0.75 / Lo(i)), "0.###")
         g2.DrawString(K, Font2, BlackBrush, Rect7, FormatI)
         g.DrawImage(NewImagen, l, 0)
+        g2.Dispose() : NewImagen.Dispose()
 
     End Sub
 
@@ -115,6 +117,7 @@ Module GraphicC
         Dim K As Decimal = Format(1 / Lo(i), "0.###")
         g2.DrawString(K, Font2, BlackBrush, Rect8, FormatI)
         g.DrawImage(NewImagen, l, 0)
+        g2.Dispose() : NewImagen.Dispose()
     End Sub
 
 End Module

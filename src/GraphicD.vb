@@ -206,7 +206,7 @@ Module GraphicD
                 ' rows the right-end table shares.
                 Select Case Tramos
                     Case 3, 5, 7, 9
-                        TableTop = TableACTop + 65
+                        TableTop = TableACTop + 63
                     Case Else
                         TableTop = TableACTop
                 End Select
@@ -320,6 +320,7 @@ Module GraphicD
         ' Sub-tables fill their cells with white; making white transparent lets the picture box
         ' background show through.
         bm.MakeTransparent(WhiteColor)
+        g.Dispose()
         FormResultados.PictureBox5.Image = bm
 
     End Sub
@@ -358,6 +359,7 @@ Module GraphicD
         gr.DrawString(v(3) & " tm", Font2, BlackBrush, Rect(10), Formato)
         gr.DrawString(v(4) & " tm", Font2, BlackBrush, Rect(11), Formato)
         g.DrawImage(bm, TableLeft, TableTop)
+        gr.Dispose() : bm.Dispose()
     End Sub
 
     '---------------------------------------------------
@@ -381,6 +383,7 @@ Module GraphicD
         gr.DrawString(v(4) & " tm", Font2, BlackBrush, Rect(4), Formato)
 
         g.DrawImage(bm, TableLeft, TableTop)
+        gr.Dispose() : bm.Dispose()
     End Sub
     '---------------------------------------------------
     Private Sub DrawTableAD()
@@ -415,6 +418,7 @@ Module GraphicD
         gr.DrawString(v(2) & " tm", Font2, BlackBrush, Rect(11), Formato)
 
         g.DrawImage(bm, TableLeft, TableTop)
+        gr.Dispose() : bm.Dispose()
     End Sub
     ''' <summary>
     ''' Sizing must mirror DrawMe's arithmetic, thresholds and pass order, or the last rows are

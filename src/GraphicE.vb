@@ -411,6 +411,7 @@ Module GraphicE
 
         ' White is made transparent so the picture box background shows through.
         bm.MakeTransparent(WhiteColor)
+        g.Dispose()
         FormResultados.PictureBox3.Image = bm
 
     End Sub
@@ -460,6 +461,7 @@ Module GraphicE
         gr.DrawString(Text2, Font2, BlackBrush, Rect4, Formato)
 
         g.DrawImage(bm, CargaLeft, CargaTop)
+        gr.Dispose() : bm.Dispose()
 
     End Sub
 
@@ -486,6 +488,7 @@ Module GraphicE
         gr.DrawString(Text2, Font2, BlackBrush, Rect4, Formato)
 
         g.DrawImage(bm, CargaLeft, CargaTop)
+        gr.Dispose() : bm.Dispose()
 
         TramoRA += CargaRA
         TramoRB += CargaRB
@@ -509,6 +512,7 @@ Module GraphicE
         gr.DrawString(Text1, Font2, BlackBrush, Rect6, Formato)
 
         g.DrawImage(bm, CargaLeft, CargaTop)
+        gr.Dispose() : bm.Dispose()
 
         TramoRA += CargaRA
         CargaTop += 41
@@ -529,6 +533,7 @@ Module GraphicE
         gr.DrawString(Text1, Font2, BlackBrush, Rect7, Formato)
 
         g.DrawImage(bm, CargaLeft, CargaTop)
+        gr.Dispose() : bm.Dispose()
 
         TramoRA += CargaRA
         CargaTop += 41

@@ -253,6 +253,7 @@ Module GraphicF
         Next
         ' White becomes transparent, so only the text shows over the picture box.
         Call b.MakeTransparent(WhiteColor)
+        g.Dispose()
         FormResultados.PictureBox6.Image = b
     End Sub
 End Module

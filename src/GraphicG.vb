@@ -190,6 +190,7 @@ Module GraphicG
             End Select
             g.DrawString(Chr(X + 64), Font2, BlackBrush, P(X) + y, t3)
         Next X
+        g.Dispose()
         FormResultados.PictureBox7.Image = imgMapaBits
         Return
     End Sub
