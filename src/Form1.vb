@@ -151,7 +151,6 @@ Public Class Form1
     ' -------------------------------------------------------------------------------
     ' ----------------------------------------------------------------------------------
     Private Sub BtnEliminarTramo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnEliminarTramo.Click
-        Dim VerdaderoP As Boolean = True
         Dim SelItem As Item
         Dim cP, cQ, Tabindex, count As Integer
         ' Needs at least two spans. Lengths after the removed span shift down one place, and the
@@ -194,7 +193,7 @@ Public Class Form1
 
             ' Right cantilever loads come after every span, so their names shift by the same
             ' counts.
-            If VDerecho = VerdaderoP Then
+            If VDerecho Then
                 For Each SelItem In Tabla1.PtD.Controls
                     Tabindex = CStr(Microsoft.VisualBasic.Right(SelItem.Name, Len(SelItem.Name) - 1))
                     Select Case SelItem.Name.Chars(0)
@@ -266,12 +265,11 @@ Public Class Form1
         ListBox1.SelectedIndex = count
     End Sub
     Private Sub ToolBar2_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar2.ButtonClick
-        Dim VerdaderoP As Boolean = True
         Me.Label3.Focus()
         x = ToolBar2.Buttons.IndexOf(e.Button)
         ' In distributed mode, the four buttons map to load types 2 to 5. In point mode, only the
         ' first two show, and they map to types 0 and 1.
-        If ToolBar1.Buttons(0).Pushed = VerdaderoP Then x += 2
+        If ToolBar1.Buttons(0).Pushed Then x += 2
         Me.Tabla1.AddItem(x)
     End Sub
     Private Sub BtnNuevo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnNuevo.Click
@@ -294,10 +292,9 @@ Public Class Form1
 
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
-        Dim VerdaderoP As Boolean = True
         VIzquierdo = CheckBox1.Checked
         Me.TextBox2.Enabled = VIzquierdo
-        If VIzquierdo = VerdaderoP Then
+        If VIzquierdo Then
             Me.TextBox2.Text = Lo(0) & " m"
             x = 0
         Else
@@ -310,10 +307,9 @@ Public Class Form1
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
-        Dim VerdaderoP As Boolean = True
         VDerecho = CheckBox2.Checked
         Me.TextBox3.Enabled = VDerecho
-        If VDerecho = VerdaderoP Then
+        If VDerecho Then
             Me.TextBox3.Text = Lo(11) & " m"
             x = 11
         Else
@@ -384,9 +380,8 @@ Public Class Form1
     End Sub
 
     Protected Overrides Sub OnMouseWheel(ByVal e As System.Windows.Forms.MouseEventArgs)
-        Dim VerdaderoP As Boolean = True
         ' The wheel scrolls only while no value box is being edited.
-        If Me.VScrollBar1.Enabled = VerdaderoP And Foc Is Nothing Then
+        If Me.VScrollBar1.Enabled And Foc Is Nothing Then
             If e.Delta < 0 Then
                 ' 50 px steps, with the same upper limit the bar itself can reach: Maximum - panel
                 ' height - 1.
@@ -428,7 +423,6 @@ Public Class Form1
 
 
     Private Sub BtnAbrirBtnGuardar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnGuardar.Click, BtnAbrir.Click
-        Dim VerdaderoP As Boolean = True
         ' A runtime error while reading the chosen file, including reading past the end of the
         ' text, resets to a new beam and shows the invalid-document message. Any other error, in
         ' a save or before the file is read, keeps the beam.
@@ -578,7 +572,7 @@ Public Class Form1
 
                     ' The enabled state of each cantilever box follows its check box, so it marks
                     ' whether that cantilever is written.
-                    If Me.TextBox2.Enabled = VerdaderoP Then
+                    If Me.TextBox2.Enabled Then
                         Archivo = Lo(0)
                         For Each item As Item In Tabla1.Pti.Controls
                             CargaIndex = item.CargaIndex() 'la cosa mas chapucera nunca hecha
@@ -605,7 +599,7 @@ Public Class Form1
                         Next
                     Next
 
-                    If Me.TextBox3.Enabled = VerdaderoP Then
+                    If Me.TextBox3.Enabled Then
                         Archivo = Archivo & "v" & Lo(11)
                         For Each item As Item In Tabla1.PtD.Controls
                             CargaIndex = item.CargaIndex()

@@ -5,8 +5,6 @@ Module GraphicC
 
     Sub DrawMe()
 
-        Dim vertemp As Boolean = True
-
         ' K and its subscript, then the fractions over and under the line at y 26 and the result.
         Rect1 = New RectangleF(4, 16, 12, 20)
         Rect2 = New RectangleF(13, 24, 22, 16)
@@ -41,7 +39,7 @@ Module GraphicC
 
         ' A true end flag means a fixed support, which gets the 1/L form; otherwise the span gets
         ' the wider 3/4·1/L form.
-        If VIzquierdo = vertemp Then
+        If VIzquierdo Then
             ' H is still 0 here, so the first span starts at the left edge. Afterwards H holds the
             ' next span's x offset.
             DrawTramoEmpotradoEmpotrado(1, H)
@@ -59,7 +57,7 @@ Module GraphicC
 
         Next
 
-        If VDerecho = vertemp Then
+        If VDerecho Then
             DrawTramoEmpotradoEmpotrado(Tramos, H)
         Else
             DrawTramoApoyadoEmpotrado(Tramos, H)

@@ -25,9 +25,6 @@ Module GraphicE
 
     Public Sub DrawMe()
 
-        Dim VIzq As Boolean = True
-        Dim VDer As Boolean = True
-
         ' Tile cells: the two end shares beside the gray lines of a span tile, the texts over and
         ' under its line, and the share and text of a cantilever tile.
         Rect1 = New RectangleF(0, 0, 50, 40)
@@ -42,8 +39,8 @@ Module GraphicE
         ' more than one span; with a single span its loads are drawn as extra rows under the span.
         GraphicWidth = Tramos * 250 + 1
         If Tramos > 1 Then
-            If VIzquierdo = VIzq Then GraphicWidth += 150
-            If VDerecho = VDer Then GraphicWidth += 150
+            If VIzquierdo Then GraphicWidth += 150
+            If VDerecho Then GraphicWidth += 150
         End If
         GraphicHeight = 0
         For t As Integer = 1 To Tramos
@@ -51,22 +48,22 @@ Module GraphicE
             If GraphicHeight < TramoHeight Then GraphicHeight = TramoHeight
         Next
         If Tramos > 1 Then
-            If VIzquierdo = VIzq Then SetTramoHeight(0)
+            If VIzquierdo Then SetTramoHeight(0)
             If GraphicHeight < TramoHeight Then
                 GraphicHeight = TramoHeight
             End If
-            If VDerecho = VDer Then SetTramoHeight(11)
+            If VDerecho Then SetTramoHeight(11)
             If GraphicHeight < TramoHeight Then
                 GraphicHeight = TramoHeight
             End If
         Else
             ' With one span the cantilever rows stack beneath the span rows, so their heights add
             ' instead of taking the maximum.
-            If VIzquierdo = VIzq Then
+            If VIzquierdo Then
                 SetTramoHeight(0)
                 GraphicHeight += TramoHeight
             End If
-            If VDerecho = VDer Then
+            If VDerecho Then
                 SetTramoHeight(11)
                 GraphicHeight += TramoHeight
             End If
@@ -87,7 +84,7 @@ Module GraphicE
 
         ' This block must run before the span loop and zero TramoRA, or span 1's left share would
         ' also include the cantilever loads.
-        If VIzquierdo = VIzq And Tramos > 1 Then
+        If VIzquierdo And Tramos > 1 Then
             StartPoint = 150
             Dim n As Integer = Tr(0).i1.GetUpperBound(0)
             If n > 0 Then
@@ -147,7 +144,7 @@ Module GraphicE
             TramoRB = 0
         Next
 
-        If VDerecho = VDer And Tramos > 1 Then
+        If VDerecho And Tramos > 1 Then
             CargaTop = 21
             CargaLeft = StartPoint + Tramos * 250
             Dim n As Integer = Tr(11).i1.GetUpperBound(0)
@@ -179,7 +176,7 @@ Module GraphicE
         ' With one span, cantilever loads are drawn as span rows whose centroid lies outside the
         ' span. This must follow the span loop: it starts from the span's own shares in R(1) and
         ' R(11), and CargaTop continues below the span rows.
-        If Tramos = 1 And VIzquierdo = VIzq Then
+        If Tramos = 1 And VIzquierdo Then
             TramoRA = R(1)
             TramoRB = R(11)
             R(0) = 0
@@ -220,7 +217,7 @@ Module GraphicE
             TramoRA = 0
             TramoRB = 0
         End If
-        If Tramos = 1 And VDerecho = VDer Then
+        If Tramos = 1 And VDerecho Then
             TramoRA = R(1)
             TramoRB = R(11)
             R(0 + 21) = 0
@@ -264,7 +261,7 @@ Module GraphicE
         If Tramos > 1 Then
             For t As Integer = 1 To Tramos
                 CargaTop = GraphicHeight - 41 - 25 - 25
-                If VIzquierdo = VIzq Then
+                If VIzquierdo Then
                     StartPoint = 150
                 Else
                     StartPoint = 0
@@ -274,7 +271,7 @@ Module GraphicE
                 ' so Case 1 and Case Tramos never coincide.
                 Select Case t
                     Case 1
-                        If VIzquierdo = VIzq Then
+                        If VIzquierdo Then
                             ' The correction is the difference of the end values over span length,
                             ' rounded to three decimals. For example, Mn(0) = -1 and MnF(0) = -3
                             ' on a 4 m span give -0.5 t, added to the left end and removed from
@@ -290,7 +287,7 @@ Module GraphicE
                             DrawCargaNegativos(CType(-(MnF(0)), Decimal) & " tm", Lo(t) & " m", RB)
                         End If
                     Case Tramos
-                        If VDerecho = VDer Then
+                        If VDerecho Then
                             RB = CType(Format((Mn(21) + MnF(t - 2)) / Lo(t), "0.###"), Decimal)
                             R(t) -= RB
                             R(t + 10) += RB
@@ -327,7 +324,7 @@ Module GraphicE
         StartPoint = 0
         Dim xh As Integer
         Dim xd As Integer
-        If VIzquierdo = VIzq And Tramos > 1 Then
+        If VIzquierdo And Tramos > 1 Then
             StartPoint = 150
             xh = 80
             xd = 143
@@ -363,7 +360,7 @@ Module GraphicE
             Dim r1 As RectangleF = New RectangleF(xh - 70, CType(GraphicHeight - 26 - h3, Single), 70, 25)
             ' With one span and a left cantilever, R(1) holds only part of the left reaction, so
             ' R(0) is added back for display.
-            If VIzquierdo = VIzq And Tramos = 1 Then
+            If VIzquierdo And Tramos = 1 Then
                 RB = R(1) + R(0)
             Else
                 RB = R(t)
@@ -372,7 +369,7 @@ Module GraphicE
             xh += 110
             g.DrawLine(BlackPen, xh, GraphicHeight - 26 - h3, xh, GraphicHeight)
             Dim r2 As New RectangleF(xh, GraphicHeight - 26 - h3, 70, 25)
-            If VDerecho = VDer And Tramos = 1 Then
+            If VDerecho And Tramos = 1 Then
                 RB = R(t + 10) + R(0 + 21)
             Else
                 RB = R(t + 10)
@@ -390,7 +387,7 @@ Module GraphicE
             g.DrawString(CType(R(t + 10) + R(t + 1), String) & " t", Font2, BlackBrush, rc, Formato)
         Next
 
-        If VDerecho = VDer And Tramos > 1 Then
+        If VDerecho And Tramos > 1 Then
             xd = StartPoint + (Tramos * 250 - 7)
             g.DrawLine(BlackPen, xd + 70 + 7, GraphicHeight - 26 - h3, xd + 70 + 7, GraphicHeight)
             Dim r2 As New RectangleF(xd + 7, CType(GraphicHeight - 26 - h3, Single), 70, 25)

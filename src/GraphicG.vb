@@ -5,10 +5,6 @@ Module GraphicG
 
     '//Dibuja el dibujo de la viga.
     Public Sub DrawMe()
-        ' Compared with VIzquierdo and VDerecho below, so those tests only check whether each
-        ' cantilever exists.
-        Dim VnoNulo As Boolean = True
-
         ' Must run first: it sets t1, t2, t3, the support positions in P and the bitmap size that
         ' everything below uses.
         Escale()
@@ -142,7 +138,7 @@ Module GraphicG
         Next X
 
         '// Dibujamos la reacion izquierda.
-        If VIzquierdo = VnoNulo Then
+        If VIzquierdo Then
             ' R(0) is the left cantilever, R(X) the left end and R(X+10) the right end of span X,
             ' and R(21) the right cantilever. A positive value is drawn above the beam for left
             ' ends and R(21), and below for right ends and R(0).
@@ -164,7 +160,7 @@ Module GraphicG
         Next X
 
         '// Dibujamos la reacion derecha.
-        If VDerecho = VnoNulo Then
+        If VDerecho Then
             DrawR(P(Tramos + 1), t1 - R(21) * EscF, t1)
         End If
 
@@ -231,7 +227,6 @@ Module GraphicG
 
     '// Calcula las posiciones de los apoyos y el tamaño de la imagen, segun va cambiando el tamaño de la viga.
     Public Sub Escale()
-        Dim VnoNulo As Boolean = True
         Dim Max As Decimal
         Dim i As Integer
 
@@ -269,7 +264,7 @@ Module GraphicG
             P(i) = 0
         Next i
 
-        If VIzquierdo = VnoNulo Then
+        If VIzquierdo Then
             P(1) = P(0) + Lo(0) * EscL
         Else
             ' Without a left cantilever, the first support sits on the 10 px margin.
@@ -279,7 +274,7 @@ Module GraphicG
         For i = 1 To Tramos
             P(i + 1) = P(i) + Lo(i) * EscL
         Next i
-        If VDerecho = VnoNulo Then
+        If VDerecho Then
             ' The right cantilever always starts at the last support, whatever Tramos is. For
             ' example, Lo(0) = 2, spans of 4 and 5, Lo(11) = 1.5 and EscL = 50 give P = 10, 110,
             ' 310, 560, then P(12) = 635 and ImgWidth = 655.

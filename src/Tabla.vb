@@ -19,11 +19,10 @@ Public Class Tabla
     End Sub
 
     Public Sub Display()
-        Dim S As Boolean = True
         'Posicionando la tabla
         Pti.Visible = VIzquierdo
         Ptd.Visible = VDerecho
-        If VIzquierdo = S Then
+        If VIzquierdo Then
             Pt0.Top = Pti.Height
         Else
             Pt0.Top = 0
@@ -38,7 +37,7 @@ Public Class Tabla
         Next
         Ptd.Top = Controls(Tramos).Top + Controls(Tramos).Height
 
-        If VDerecho = S Then
+        If VDerecho Then
             Me.Height = Ptd.Top + Ptd.Height
         Else
             Me.Height = Controls(Tramos).Top + Controls(Tramos).Height
