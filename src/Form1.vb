@@ -107,13 +107,13 @@ Public Class Form1
 
             ' A period is turned into a comma, so the comma is the only decimal separator that
             ' reaches the text.
-            If CStr(e.KeyChar) = "." Then
+            If e.KeyChar = "." Then
                 e.KeyChar = ","
             End If
 
             ' A second comma is refused, unless the selection it would replace already holds the
             ' comma.
-            If InStr(sender.SelectedText, ",") = 0 And CStr(e.KeyChar) = "," And InStr(sender.text, ",") > 0 Then
+            If InStr(sender.SelectedText, ",") = 0 And e.KeyChar = "," And InStr(sender.text, ",") > 0 Then
                 e.Handled = True
                 Beep()
             End If
@@ -179,7 +179,7 @@ Public Class Form1
                         ' Example: if the removed span had two Q loads, Q5 on the next span
                         ' becomes Q3.
                         For y = SigTramo.Controls.Count - 1 To 0 Step -1 'voy llevando el cargaIndex de SigTramo a Tramo
-                            Tabindex = CStr(Microsoft.VisualBasic.Right(SigTramo.Controls(0).Name, Len(SigTramo.Controls(0).Name) - 1))
+                            Tabindex = Microsoft.VisualBasic.Right(SigTramo.Controls(0).Name, Len(SigTramo.Controls(0).Name) - 1)
                             Select Case SigTramo.Controls(0).Name.Chars(0)
                                 Case "Q" : SigTramo.Controls(0).Name = "Q" & Tabindex - cQ
                                 Case "P" : SigTramo.Controls(0).Name = "P" & Tabindex - cP
@@ -195,7 +195,7 @@ Public Class Form1
             ' counts.
             If VDerecho Then
                 For Each SelItem In Tabla1.PtD.Controls
-                    Tabindex = CStr(Microsoft.VisualBasic.Right(SelItem.Name, Len(SelItem.Name) - 1))
+                    Tabindex = Microsoft.VisualBasic.Right(SelItem.Name, Len(SelItem.Name) - 1)
                     Select Case SelItem.Name.Chars(0)
                         Case "Q" : SelItem.Name = "Q" & Tabindex - cQ
                         Case "P" : SelItem.Name = "P" & Tabindex - cP
@@ -667,11 +667,11 @@ ErrorHandler:
                 Beep()
             End If
 
-            If CStr(e.KeyChar) = "." Then
+            If e.KeyChar = "." Then
                 e.KeyChar = ","
             End If
 
-            If InStr(sender.SelectedText, ",") = 0 And CStr(e.KeyChar) = "," And InStr(sender.Text, ",") > 0 Then
+            If InStr(sender.SelectedText, ",") = 0 And e.KeyChar = "," And InStr(sender.Text, ",") > 0 Then
                 e.Handled = True
                 Beep()
             End If

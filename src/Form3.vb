@@ -29,7 +29,7 @@ Public Class Form3
                 Reaccion = R(k + 9) + R(k)
                 Momento = -MnF(k - 2)
             End If
-            ListView1.Items.Add(New ListViewItem(New String() {Chr(k + 64), CType(Reaccion, String) & " t", CType(Momento, String) & " tm"}))
+            ListView1.Items.Add(New ListViewItem(New String() {Chr(k + 64), Reaccion & " t", Momento & " tm"}))
         Next
 
         For k = 1 To Tramos

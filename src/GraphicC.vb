@@ -79,7 +79,7 @@ Module GraphicC
         g2.DrawLine(BlackPen, 189, 0, 189, 53)
         g2.DrawString("K", Font3, BlackBrush, Rect1, FormatI)
         ' Spans are labelled by their support letters: span 1 is AB, span 2 is BC.
-        g2.DrawString(CStr(Chr(i + 64) & Chr(i + 65)), Font2, BlackBrush, Rect2, FormatI)
+        g2.DrawString(Chr(i + 64) & Chr(i + 65), Font2, BlackBrush, Rect2, FormatI)
         g2.DrawString("=", Font3, BlackBrush, Rect3, FormatI)
         g2.DrawLine(BlackPen, 47, 26, 67, 26)
         g2.DrawString(".", Font3, BlackBrush, Rect6)
@@ -106,7 +106,7 @@ Module GraphicC
         g2 = Graphics.FromImage(NewImagen)
         g2.DrawLine(BlackPen, 159, 0, 159, 53)
         g2.DrawString("K", Font3, BlackBrush, Rect1, FormatI)
-        g2.DrawString(CStr(Chr(i + 64) & Chr(i + 65)), Font2, BlackBrush, Rect2, FormatI)
+        g2.DrawString(Chr(i + 64) & Chr(i + 65), Font2, BlackBrush, Rect2, FormatI)
         g2.DrawString("=", Font3, BlackBrush, Rect3, FormatI)
         g2.DrawLine(BlackPen, 47, 26, 87, 26)
         g2.DrawString("1", Font2, BlackBrush, Rect13, Formato)

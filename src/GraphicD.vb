@@ -37,7 +37,7 @@ Module GraphicD
         If VIzquierdo = True Then
             t1(0) = Format(1 / Lo(1), "0.###")
         Else
-            t1(0) = Format(CDec(0.75 / CDbl(Lo(1))), "0.###")
+            t1(0) = Format(CDec(0.75 / Lo(1)), "0.###")
         End If
         For i = 2 To Tramos - 1
             t1(i - 1) = Format(1 / Lo(i), "0.###")
@@ -45,7 +45,7 @@ Module GraphicD
         If VDerecho = True Then
             t1(Tramos - 1) = Format(1 / Lo(Tramos), "0.###")
         Else
-            t1(Tramos - 1) = Format(CDec((0.75) / CDbl(Lo(Tramos))), "0.###")
+            t1(Tramos - 1) = Format(CDec(0.75 / Lo(Tramos)), "0.###")
         End If
         ' This is the distribution factor of the left member at each joint; the right member's
         ' factor is drawn as 1 - t2. For example, K 0.188 and 0.2 give 0.485 and 0.515.
@@ -231,7 +231,7 @@ Module GraphicD
                 For i = 1 To Tramos - 1 Step 2
                     ' A joint below the 0.003 tolerance is not drawn, and its carry-overs are
                     ' dropped to zero.
-                    If CDbl(MI(i - 1)) < -0.003 Or CDbl(MI(i - 1)) > 0.003 Or CDbl(MI(i)) < -0.003 Or CDbl(MI(i)) > 0.003 Then
+                    If MI(i - 1) < -0.003 Or MI(i - 1) > 0.003 Or MI(i) < -0.003 Or MI(i) > 0.003 Then
                         TableLeft = j + (i - 1) * 120
                         TableTop = TableACTop
 
@@ -254,7 +254,7 @@ Module GraphicD
                 flag = False
                 If VIzquierdo = True Then
                     ' Cantilever ends use a looser 0.006 tolerance.
-                    If CDbl(MI(0)) > 0.006 Or CDbl(MI(0)) < -0.006 Then
+                    If MI(0) > 0.006 Or MI(0) < -0.006 Then
                         flag = True
                         TableLeft = 58
                         TableTop = TableACTop + 63
@@ -274,7 +274,7 @@ Module GraphicD
                 TableACTop += 63
 
                 For i = 2 To Tramos - 1 Step 2
-                    If CDbl(MI(i - 1)) < -0.003 Or CDbl(MI(i - 1)) > 0.003 Or CDbl(MI(i)) < -0.003 Or CDbl(MI(i)) > 0.003 Then
+                    If MI(i - 1) < -0.003 Or MI(i - 1) > 0.003 Or MI(i) < -0.003 Or MI(i) > 0.003 Then
                         flag = True
                         TableLeft = j + (i - 1) * 120
                         TableTop = TableACTop
@@ -296,7 +296,7 @@ Module GraphicD
                 Next
 
                 If VDerecho = True Then
-                    If CDbl(MI(Tramos - 1)) > 0.006 Or CDbl(MI(Tramos - 1)) < -0.006 Then
+                    If MI(Tramos - 1) > 0.006 Or MI(Tramos - 1) < -0.006 Then
                         flag = True
                         TableLeft = j + (Tramos - 1) * 120
                         Select Case Tramos
@@ -488,7 +488,7 @@ Module GraphicD
             flagA = False
             flagT = False
             For i = 1 To Tramos - 1 Step 2
-                If CDbl(MI(i - 1)) < -0.003 Or CDbl(MI(i - 1)) > 0.003 Or CDbl(MI(i)) < -0.003 Or CDbl(MI(i)) > 0.003 Then
+                If MI(i - 1) < -0.003 Or MI(i - 1) > 0.003 Or MI(i) < -0.003 Or MI(i) > 0.003 Then
                     flagA = True
                     v(0) = -(MI(i - 1) + MI(i))
                     v(1) = Format(t2(i - 1) * v(0), "0.###")
@@ -504,7 +504,7 @@ Module GraphicD
             Next
 
             If VIzquierdo = True Then
-                If CDbl(MI(0)) > 0.006 Or CDbl(MI(0)) < -0.006 Then
+                If MI(0) > 0.006 Or MI(0) < -0.006 Then
                     flagT = True
                     v(0) = -MI(0)
                     MI(0) = Format((v(0) / 2), "0.###")
@@ -515,7 +515,7 @@ Module GraphicD
             End If
 
             For i = 2 To Tramos - 1 Step 2
-                If CDbl(MI(i - 1)) < -0.003 Or CDbl(MI(i - 1)) > 0.003 Or CDbl(MI(i)) < -0.003 Or CDbl(MI(i)) > 0.003 Then
+                If MI(i - 1) < -0.003 Or MI(i - 1) > 0.003 Or MI(i) < -0.003 Or MI(i) > 0.003 Then
                     flagT = True
                     v(0) = -(MI(i - 1) + MI(i))
                     v(1) = Format(t2(i - 1) * v(0), "0.###")
@@ -531,7 +531,7 @@ Module GraphicD
             Next
 
             If VDerecho = True Then
-                If CDbl(MI(Tramos - 1)) > 0.006 Or CDbl(MI(Tramos - 1)) < -0.006 Then
+                If MI(Tramos - 1) > 0.006 Or MI(Tramos - 1) < -0.006 Then
                     flagT = True
                     v(0) = -MI(Tramos - 1)
                     MI(Tramos - 1) = Format((v(0) / 2), "0.###")

@@ -101,11 +101,11 @@ Module GraphicE
             n = Tr(0).i4.GetUpperBound(0)
             If n > 0 Then
                 For m As Integer = 1 To n
-                    DrawCargaVIzquierdo(Tr(0).i4(m).v & " t/m . " & CType(Tr(0).i4(m).b - Tr(0).i4(m).a, Decimal) & " m", Tr(0).i4(m).v * (Tr(0).i4(m).b - Tr(0).i4(m).a))
+                    DrawCargaVIzquierdo(Tr(0).i4(m).v & " t/m . " & (Tr(0).i4(m).b - Tr(0).i4(m).a) & " m", Tr(0).i4(m).v * (Tr(0).i4(m).b - Tr(0).i4(m).a))
                 Next
             End If
             If Tr(0).i5.v > 0 Then
-                DrawCargaVIzquierdo(Tr(0).i5.v & " t/m . " & CType(Lo(0) - Tr(0).i5.a, Decimal) & " m", Tr(0).i5.v * (Lo(0) - Tr(0).i5.a))
+                DrawCargaVIzquierdo(Tr(0).i5.v & " t/m . " & (Lo(0) - Tr(0).i5.a) & " m", Tr(0).i5.v * (Lo(0) - Tr(0).i5.a))
             End If
             R(0) = TramoRA
             TramoRA = 0
@@ -124,19 +124,19 @@ Module GraphicE
                 Next
             End If
             If Tr(t).i2.v > 0 Then
-                DrawCargaTramo(Tr(t).i2.v & " t/m . " & Lo(t) & " m", "2", Tr(t).i2.v * Lo(t), CType(0.5, Decimal))
+                DrawCargaTramo(Tr(t).i2.v & " t/m . " & Lo(t) & " m", "2", Tr(t).i2.v * Lo(t), 0.5)
             End If
             If Tr(t).i3.v > 0 Then
-                DrawCargaTramo(Tr(t).i3.v & " t/m . " & Tr(t).i3.a & " m . " & CType(Tr(t).i3.a / 2, Decimal) & " m", Lo(t) & " m", Tr(t).i3.v * Tr(t).i3.a, (Tr(t).i3.a / 2) / Lo(t))
+                DrawCargaTramo(Tr(t).i3.v & " t/m . " & Tr(t).i3.a & " m . " & (Tr(t).i3.a / 2) & " m", Lo(t) & " m", Tr(t).i3.v * Tr(t).i3.a, (Tr(t).i3.a / 2) / Lo(t))
             End If
             n = Tr(t).i4.GetUpperBound(0)
             If n > 0 Then
                 For m As Integer = 1 To n
-                    DrawCargaTramo(Tr(t).i4(m).v & " t/m . " & CType(Tr(t).i4(m).b - Tr(t).i4(m).a, Decimal) & " m . " & CType(Tr(t).i4(m).a + (Tr(t).i4(m).b - Tr(t).i4(m).a) / 2, Decimal) & " m", Lo(t) & " m", Tr(t).i4(m).v * (Tr(t).i4(m).b - Tr(t).i4(m).a), (Tr(t).i4(m).a + (Tr(t).i4(m).b - Tr(t).i4(m).a) / 2) / Lo(t))
+                    DrawCargaTramo(Tr(t).i4(m).v & " t/m . " & (Tr(t).i4(m).b - Tr(t).i4(m).a) & " m . " & (Tr(t).i4(m).a + (Tr(t).i4(m).b - Tr(t).i4(m).a) / 2) & " m", Lo(t) & " m", Tr(t).i4(m).v * (Tr(t).i4(m).b - Tr(t).i4(m).a), (Tr(t).i4(m).a + (Tr(t).i4(m).b - Tr(t).i4(m).a) / 2) / Lo(t))
                 Next
             End If
             If Tr(t).i5.v > 0 Then
-                DrawCargaTramo(Tr(t).i5.v & " t/m . " & CType(Lo(t) - Tr(t).i5.a, Decimal) & " m . " & CType(Tr(t).i5.a + (Lo(t) - Tr(t).i5.a) / 2, Decimal) & " m", Lo(t) & " m", Tr(t).i5.v * (Lo(t) - Tr(t).i5.a), (Tr(t).i5.a + (Lo(t) - Tr(t).i5.a) / 2) / Lo(t))
+                DrawCargaTramo(Tr(t).i5.v & " t/m . " & (Lo(t) - Tr(t).i5.a) & " m . " & (Tr(t).i5.a + (Lo(t) - Tr(t).i5.a) / 2) & " m", Lo(t) & " m", Tr(t).i5.v * (Lo(t) - Tr(t).i5.a), (Tr(t).i5.a + (Lo(t) - Tr(t).i5.a) / 2) / Lo(t))
             End If
             R(t) = TramoRA
             R(t + 10) = TramoRB
@@ -162,11 +162,11 @@ Module GraphicE
             n = Tr(11).i4.GetUpperBound(0)
             If n > 0 Then
                 For m As Integer = 1 To n
-                    DrawCargaVDerecho(Tr(11).i4(m).v & " t/m . " & CType(Tr(11).i4(m).b - Tr(11).i4(m).a, Decimal) & " m", Tr(11).i4(m).v * (Tr(11).i4(m).b - Tr(11).i4(m).a))
+                    DrawCargaVDerecho(Tr(11).i4(m).v & " t/m . " & (Tr(11).i4(m).b - Tr(11).i4(m).a) & " m", Tr(11).i4(m).v * (Tr(11).i4(m).b - Tr(11).i4(m).a))
                 Next
             End If
             If Tr(11).i5.v > 0 Then
-                DrawCargaVDerecho(Tr(11).i5.v & " t/m . " & CType(Lo(11) - Tr(11).i5.a, Decimal) & " m", Tr(11).i5.v * (Lo(11) - Tr(11).i5.a))
+                DrawCargaVDerecho(Tr(11).i5.v & " t/m . " & (Lo(11) - Tr(11).i5.a) & " m", Tr(11).i5.v * (Lo(11) - Tr(11).i5.a))
             End If
             R(0 + 21) = TramoRA
             TramoRA = 0
@@ -187,27 +187,27 @@ Module GraphicE
                     ' The ratio is negative here. For example, 2 t at 1 m beyond the left support
                     ' of a 4 m span gives a ratio of -0.25, a right share of -0.5 t and a left
                     ' share of 2.5 t.
-                    DrawCargaTramo(Tr(0).i1(m).v & " t . " & CType(Lo(0) - Tr(0).i1(m).a, Decimal) & " m", Lo(1) & " m", Tr(0).i1(m).v, (-(Lo(0) - Tr(0).i1(m).a)) / Lo(1))
+                    DrawCargaTramo(Tr(0).i1(m).v & " t . " & (Lo(0) - Tr(0).i1(m).a) & " m", Lo(1) & " m", Tr(0).i1(m).v, (-(Lo(0) - Tr(0).i1(m).a)) / Lo(1))
                     R(0) = R(0) + Tr(0).i1(m).v
                 Next
             End If
             If Tr(0).i2.v > 0 Then
-                DrawCargaTramo(Tr(0).i2.v & " t/m . " & Lo(0) & " m . " & CType(Lo(0) / 2, Decimal) & " m", Lo(1) & " m", Tr(0).i2.v * Lo(0), ((-Lo(0)) / 2) / Lo(1))
+                DrawCargaTramo(Tr(0).i2.v & " t/m . " & Lo(0) & " m . " & (Lo(0) / 2) & " m", Lo(1) & " m", Tr(0).i2.v * Lo(0), ((-Lo(0)) / 2) / Lo(1))
                 R(0) = R(0) + (Tr(0).i2.v * Lo(0))
             End If
             If Tr(0).i3.v > 0 Then
-                DrawCargaTramo(Tr(0).i3.v & " t/m . " & Tr(0).i3.a & " m . " & CType(Tr(0).i3.a / 2 + (Lo(0) - Tr(0).i3.a), Decimal) & " m", Lo(1) & " m", Tr(0).i3.v * Tr(0).i3.a, (-(Tr(0).i3.a / 2 + (Lo(0) - Tr(0).i3.a))) / Lo(1))
+                DrawCargaTramo(Tr(0).i3.v & " t/m . " & Tr(0).i3.a & " m . " & (Tr(0).i3.a / 2 + (Lo(0) - Tr(0).i3.a)) & " m", Lo(1) & " m", Tr(0).i3.v * Tr(0).i3.a, (-(Tr(0).i3.a / 2 + (Lo(0) - Tr(0).i3.a))) / Lo(1))
                 R(0) = R(0) + (Tr(0).i3.v * Tr(0).i3.a)
             End If
             n = Tr(0).i4.GetUpperBound(0)
             If n > 0 Then
                 For m As Integer = 1 To n
-                    DrawCargaTramo(Tr(0).i4(m).v & " t/m . " & CType(Tr(0).i4(m).b - Tr(0).i4(m).a, Decimal) & " m . " & CType((Tr(0).i4(m).b - Tr(0).i4(m).a) / 2 + (Lo(0) - Tr(0).i4(m).b), Decimal) & " m", Lo(1) & " m", Tr(0).i4(m).v * (Tr(0).i4(m).b - Tr(0).i4(m).a), (-(((Tr(0).i4(m).b - Tr(0).i4(m).a) / 2) + (Lo(0) - Tr(0).i4(m).b))) / Lo(1))
+                    DrawCargaTramo(Tr(0).i4(m).v & " t/m . " & (Tr(0).i4(m).b - Tr(0).i4(m).a) & " m . " & ((Tr(0).i4(m).b - Tr(0).i4(m).a) / 2 + (Lo(0) - Tr(0).i4(m).b)) & " m", Lo(1) & " m", Tr(0).i4(m).v * (Tr(0).i4(m).b - Tr(0).i4(m).a), (-(((Tr(0).i4(m).b - Tr(0).i4(m).a) / 2) + (Lo(0) - Tr(0).i4(m).b))) / Lo(1))
                     R(0) = R(0) + Tr(0).i4(m).v * (Tr(0).i4(m).b - Tr(0).i4(m).a)
                 Next
             End If
             If Tr(0).i5.v > 0 Then
-                DrawCargaTramo(Tr(0).i5.v & " t/m . " & CType(Lo(0) - Tr(0).i5.a, Decimal) & " m . " & CType((Lo(0) - Tr(0).i5.a) / 2, Decimal) & " m", Lo(1) & " m", Tr(0).i5.v * (Lo(0) - Tr(0).i5.a), (-((Lo(0) - Tr(0).i5.a) / 2)) / Lo(1))
+                DrawCargaTramo(Tr(0).i5.v & " t/m . " & (Lo(0) - Tr(0).i5.a) & " m . " & ((Lo(0) - Tr(0).i5.a) / 2) & " m", Lo(1) & " m", Tr(0).i5.v * (Lo(0) - Tr(0).i5.a), (-((Lo(0) - Tr(0).i5.a) / 2)) / Lo(1))
                 R(0) = R(0) + Tr(0).i5.v * (Lo(0) - Tr(0).i5.a)
             End If
             ' Subtracting the cantilever total leaves R(1) with the span share plus only the extra
@@ -232,22 +232,22 @@ Module GraphicE
                 Next
             End If
             If Tr(11).i2.v > 0 Then
-                DrawCargaTramo(Tr(11).i2.v & " t/m . " & Lo(11) & " m . " & CType(Lo(11) / 2, Decimal) & " m", Lo(1) & " m", Tr(11).i2.v * Lo(11), ((Lo(11) / 2) + Lo(1)) / Lo(1))
+                DrawCargaTramo(Tr(11).i2.v & " t/m . " & Lo(11) & " m . " & (Lo(11) / 2) & " m", Lo(1) & " m", Tr(11).i2.v * Lo(11), ((Lo(11) / 2) + Lo(1)) / Lo(1))
                 R(0 + 21) = R(0 + 21) + (Tr(11).i2.v * Lo(11))
             End If
             If Tr(11).i3.v > 0 Then
-                DrawCargaTramo(Tr(11).i3.v & " t/m . " & Tr(11).i3.a & " m . " & CType(Tr(11).i3.a / 2, Decimal) & " m", Lo(1) & " m", Tr(11).i3.v * Tr(11).i3.a, ((Tr(11).i3.a / 2) + Lo(1)) / Lo(1))
+                DrawCargaTramo(Tr(11).i3.v & " t/m . " & Tr(11).i3.a & " m . " & (Tr(11).i3.a / 2) & " m", Lo(1) & " m", Tr(11).i3.v * Tr(11).i3.a, ((Tr(11).i3.a / 2) + Lo(1)) / Lo(1))
                 R(0 + 21) = R(0 + 21) + (Tr(11).i3.v * Tr(11).i3.a)
             End If
             n = Tr(11).i4.GetUpperBound(0)
             If n > 0 Then
                 For m As Integer = 1 To n
-                    DrawCargaTramo(Tr(11).i4(m).v & " t/m . " & CType(Tr(11).i4(m).b - Tr(11).i4(m).a, Decimal) & " m . " & CType(Tr(11).i4(m).a + ((Tr(11).i4(m).b - Tr(11).i4(m).a) / 2), Decimal) & " m", Lo(1) & " m", Tr(11).i4(m).v * (Tr(11).i4(m).b - Tr(11).i4(m).a), (((Tr(11).i4(m).a + ((Tr(11).i4(m).b - Tr(11).i4(m).a) / 2)) + Lo(1)) / Lo(1)))
+                    DrawCargaTramo(Tr(11).i4(m).v & " t/m . " & (Tr(11).i4(m).b - Tr(11).i4(m).a) & " m . " & (Tr(11).i4(m).a + ((Tr(11).i4(m).b - Tr(11).i4(m).a) / 2)) & " m", Lo(1) & " m", Tr(11).i4(m).v * (Tr(11).i4(m).b - Tr(11).i4(m).a), (((Tr(11).i4(m).a + ((Tr(11).i4(m).b - Tr(11).i4(m).a) / 2)) + Lo(1)) / Lo(1)))
                     R(0 + 21) = R(0 + 21) + Tr(11).i4(m).v * (Tr(11).i4(m).b - Tr(11).i4(m).a)
                 Next
             End If
             If Tr(11).i5.v > 0 Then
-                DrawCargaTramo(Tr(11).i5.v & " t/m . " & CType(Lo(11) - Tr(11).i5.a, Decimal) & " m . " & CType(((Lo(11) - Tr(11).i5.a) / 2) + Tr(11).i5.a, Decimal) & " m", Lo(1) & " m", Tr(11).i5.v * (Lo(11) - Tr(11).i5.a), (((((Lo(11) - Tr(11).i5.a) / 2) + Tr(11).i5.a) + Lo(1)) / Lo(1)))
+                DrawCargaTramo(Tr(11).i5.v & " t/m . " & (Lo(11) - Tr(11).i5.a) & " m . " & (((Lo(11) - Tr(11).i5.a) / 2) + Tr(11).i5.a) & " m", Lo(1) & " m", Tr(11).i5.v * (Lo(11) - Tr(11).i5.a), (((((Lo(11) - Tr(11).i5.a) / 2) + Tr(11).i5.a) + Lo(1)) / Lo(1)))
                 R(0 + 21) = R(0 + 21) + (Tr(11).i5.v * (Lo(11) - Tr(11).i5.a))
             End If
             R(1) = TramoRA
@@ -279,12 +279,12 @@ Module GraphicE
                             RB = CType(Format((MnF(0) - Mn(0)) / Lo(t), "0.###"), Decimal)
                             R(t) += RB
                             R(t + 10) -= RB
-                            DrawCargaNegativos(CType(-(Mn(0)), Decimal) & " tm  -  " & CType(-(MnF(0)), Decimal) & " tm", Lo(t) & " m", RB)
+                            DrawCargaNegativos(-Mn(0) & " tm  -  " & -MnF(0) & " tm", Lo(t) & " m", RB)
                         Else
                             RB = CType(Format(MnF(0) / Lo(t), "0.###"), Decimal)
                             R(t) += RB
                             R(t + 10) -= RB
-                            DrawCargaNegativos(CType(-(MnF(0)), Decimal) & " tm", Lo(t) & " m", RB)
+                            DrawCargaNegativos(-MnF(0) & " tm", Lo(t) & " m", RB)
                         End If
                     Case Tramos
                         If VDerecho Then
@@ -293,12 +293,12 @@ Module GraphicE
                             R(t + 10) += RB
                             ' -RB is passed so the tile's left figure matches the change made to
                             ' R(t).
-                            DrawCargaNegativos(CType(-(MnF(t - 2)), Decimal) & " tm  -  " & CType(Mn(21), Decimal) & " tm", Lo(t) & " m", -RB)
+                            DrawCargaNegativos(-MnF(t - 2) & " tm  -  " & Mn(21) & " tm", Lo(t) & " m", -RB)
                         Else
                             RB = CType(Format(MnF(t - 2) / Lo(t), "0.###"), Decimal)
                             R(t) -= RB
                             R(t + 10) += RB
-                            DrawCargaNegativos(CType(-(MnF(t - 2)), Decimal) & " tm", Lo(t) & " m", -RB)
+                            DrawCargaNegativos(-MnF(t - 2) & " tm", Lo(t) & " m", -RB)
                         End If
                     Case Else
                         ' MnF(t - 2) is read at the left support of span t and MnF(t - 1) at its
@@ -306,7 +306,7 @@ Module GraphicE
                         RB = CType(Format((MnF(t - 1) - MnF(t - 2)) / Lo(t), "0.###"), Decimal)
                         R(t) += RB
                         R(t + 10) -= RB
-                        DrawCargaNegativos(CType(-(MnF(t - 2)), Decimal) & " tm  -  " & CType(-(MnF(t - 1)), Decimal) & " tm", Lo(t) & " m", RB)
+                        DrawCargaNegativos(-MnF(t - 2) & " tm  -  " & -MnF(t - 1) & " tm", Lo(t) & " m", RB)
                 End Select
             Next
         End If
@@ -331,12 +331,12 @@ Module GraphicE
             g.DrawLine(BlackPen, xh, GraphicHeight - 26 - h3, xh, GraphicHeight)
             ' The cantilever reaction box spans x 80–150. The summed box spans 80–220, centred on
             ' the first support at x = 150.
-            Dim rc As New RectangleF(80, CType(GraphicHeight - 26 - h3, Single), 70, 25)
-            g.DrawString(CType(R(0), String) & " t", Font2, BlackBrush, rc, Formato)
+            Dim rc As New RectangleF(80, GraphicHeight - 26 - h3, 70, 25)
+            g.DrawString(R(0) & " t", Font2, BlackBrush, rc, Formato)
             g.DrawLine(BlackPen, xh, GraphicHeight - 26, xh + 70 + 70, GraphicHeight - 26)
-            Dim r2 As New RectangleF(80, CType(GraphicHeight - 26, Single) - 0, 140, 25)
+            Dim r2 As New RectangleF(80, GraphicHeight - 26, 140, 25)
             rc = r2
-            g.DrawString(CType((R(0) + R(1)), String) & " t", Font2, BlackBrush, rc, Formato)
+            g.DrawString((R(0) + R(1)) & " t", Font2, BlackBrush, rc, Formato)
         Else
             xd = 0
         End If
@@ -357,7 +357,7 @@ Module GraphicE
         For t As Integer = 1 To Tramos
             xh = StartPoint + (t - 1) * 250 + 70
             g.DrawLine(BlackPen, xh, GraphicHeight - 26 - h3, xh, GraphicHeight)
-            Dim r1 As RectangleF = New RectangleF(xh - 70, CType(GraphicHeight - 26 - h3, Single), 70, 25)
+            Dim r1 As RectangleF = New RectangleF(xh - 70, GraphicHeight - 26 - h3, 70, 25)
             ' With one span and a left cantilever, R(1) holds only part of the left reaction, so
             ' R(0) is added back for display.
             If VIzquierdo And Tramos = 1 Then
@@ -365,7 +365,7 @@ Module GraphicE
             Else
                 RB = R(t)
             End If
-            g.DrawString(CType(RB, String) & " t", Font2, BlackBrush, r1, Formato)
+            g.DrawString(RB & " t", Font2, BlackBrush, r1, Formato)
             xh += 110
             g.DrawLine(BlackPen, xh, GraphicHeight - 26 - h3, xh, GraphicHeight)
             Dim r2 As New RectangleF(xh, GraphicHeight - 26 - h3, 70, 25)
@@ -374,7 +374,7 @@ Module GraphicE
             Else
                 RB = R(t + 10)
             End If
-            g.DrawString(CType(RB, String) & " t", Font2, BlackBrush, r2, Formato)
+            g.DrawString(RB & " t", Font2, BlackBrush, r2, Formato)
         Next
 
         For t As Integer = 1 To Tramos - 1
@@ -383,19 +383,19 @@ Module GraphicE
             ' of span t + 1.
             xh = StartPoint + (t - 1) * 250 + 70 + 70 + 40
             g.DrawLine(BlackPen, xh, GraphicHeight - 26, xh + 140, GraphicHeight - 26)
-            Dim rc As New RectangleF(xh, CType(GraphicHeight - 26, Single), 140, 25)
-            g.DrawString(CType(R(t + 10) + R(t + 1), String) & " t", Font2, BlackBrush, rc, Formato)
+            Dim rc As New RectangleF(xh, GraphicHeight - 26, 140, 25)
+            g.DrawString((R(t + 10) + R(t + 1)) & " t", Font2, BlackBrush, rc, Formato)
         Next
 
         If VDerecho And Tramos > 1 Then
             xd = StartPoint + (Tramos * 250 - 7)
             g.DrawLine(BlackPen, xd + 70 + 7, GraphicHeight - 26 - h3, xd + 70 + 7, GraphicHeight)
-            Dim r2 As New RectangleF(xd + 7, CType(GraphicHeight - 26 - h3, Single), 70, 25)
-            g.DrawString(CType(R(0 + 21), String) & " t", Font2, BlackBrush, r2, Formato)
+            Dim r2 As New RectangleF(xd + 7, GraphicHeight - 26 - h3, 70, 25)
+            g.DrawString(R(0 + 21) & " t", Font2, BlackBrush, r2, Formato)
             g.DrawLine(BlackPen, xd + 70 + 7 - 70 - 70, GraphicHeight - 26, xd + 70 + 7, GraphicHeight - 26)
-            Dim rc As New RectangleF(xd + 7 - 70, CType(GraphicHeight - 26, Single), 140, 25)
+            Dim rc As New RectangleF(xd + 7 - 70, GraphicHeight - 26, 140, 25)
             r2 = rc
-            g.DrawString(CType(R(Tramos + 10) + R(0 + 21), String) & " t", Font2, BlackBrush, r2, Formato)
+            g.DrawString((R(Tramos + 10) + R(0 + 21)) & " t", Font2, BlackBrush, r2, Formato)
         Else
             xd = StartPoint + (Tramos * 250 - 14)
         End If
@@ -451,8 +451,8 @@ Module GraphicE
         gr.DrawLine(GrayPen, 50, 0, 50, 40)
         gr.DrawLine(GrayPen, 200, 0, 200, 40)
 
-        gr.DrawString(CType(RA, String) & " t", Font2, BlackBrush, Rect1, Formato)
-        gr.DrawString(CType(-RA, String) & " t", Font2, BlackBrush, Rect2, Formato)
+        gr.DrawString(RA & " t", Font2, BlackBrush, Rect1, Formato)
+        gr.DrawString(-RA & " t", Font2, BlackBrush, Rect2, Formato)
 
         gr.DrawString(Text1, Font2, BlackBrush, Rect3, Formato)
         gr.DrawString(Text2, Font2, BlackBrush, Rect4, Formato)
@@ -478,8 +478,8 @@ Module GraphicE
         CargaRB = CType(Format(Q * vRB, "0.###"), Decimal)
         CargaRA = CType(Format(CType(CType(Format(Q, "0.###"), Double) - CargaRB, Decimal), "0.###"), Decimal)
 
-        gr.DrawString(CType(CargaRA, String) & " t", Font2, BlackBrush, Rect1, Formato)
-        gr.DrawString(CType(CargaRB, String) & " t", Font2, BlackBrush, Rect2, Formato)
+        gr.DrawString(CargaRA & " t", Font2, BlackBrush, Rect1, Formato)
+        gr.DrawString(CargaRB & " t", Font2, BlackBrush, Rect2, Formato)
 
         gr.DrawString(Text1, Font2, BlackBrush, Rect3, Formato)
         gr.DrawString(Text2, Font2, BlackBrush, Rect4, Formato)
@@ -504,7 +504,7 @@ Module GraphicE
         ' A cantilever load goes wholly to its one support, with no split.
         CargaRA = CType(Format(vRA, "0.###"), Decimal)
 
-        gr.DrawString(CType(CargaRA, String) & " t", Font2, BlackBrush, Rect5, Formato)
+        gr.DrawString(CargaRA & " t", Font2, BlackBrush, Rect5, Formato)
 
         gr.DrawString(Text1, Font2, BlackBrush, Rect6, Formato)
 
@@ -525,7 +525,7 @@ Module GraphicE
 
         CargaRA = CType(Format(vRA, "0.###"), Decimal)
 
-        gr.DrawString(CType(CargaRA, String) & " t", Font2, BlackBrush, Rect1, Formato)
+        gr.DrawString(CargaRA & " t", Font2, BlackBrush, Rect1, Formato)
 
         gr.DrawString(Text1, Font2, BlackBrush, Rect7, Formato)
 

@@ -56,13 +56,13 @@ Module GraphicG
                 ' A label goes either right of its point or right-aligned in a 120 px box ending 5
                 ' px to its left, depending on sign and on which end of the beam the span is. Zero
                 ' values are labelled only on inner spans.
-                If CType(Spr(X)(y).v, Decimal) < 0 Then '// Si V es menor que cero.
+                If Spr(X)(y).v < 0 Then '// Si V es menor que cero.
                     If X = 0 Then '// VAo.
                         g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, pointf(y).X + 5, pointf(y).Y - 12)
                     Else '// /V0.
                         g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, New RectangleF(pointf(y).X - 125, pointf(y).Y - 10, 120, 10), FormatD)
                     End If
-                ElseIf CType(Spr(X)(y).v, Decimal) > 0 Then '// Si V es Mayor que cero.
+                ElseIf Spr(X)(y).v > 0 Then '// Si V es Mayor que cero.
                     If X = 11 Then '// /V0.
                         g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, New RectangleF(pointf(y).X - 125, pointf(y).Y - 10, 120, 10), FormatD)
                     Else '// VAo.
@@ -244,7 +244,7 @@ Module GraphicG
 
         Max = 0
         For i = 11 To 20
-            If Max < CType(R(i), Decimal) Then Max = R(i)
+            If Max < R(i) Then Max = R(i)
         Next i
         If Max < R(0) Then Max = R(0)
         ' This is the room below the beam, at least 65 px, which also holds the point-load
