@@ -168,7 +168,7 @@ Module GraphicE
             If Tr(11).i5.v > 0 Then
                 DrawCargaVDerecho(Tr(11).i5.v & " t/m . " & (Lo(11) - Tr(11).i5.a) & " m", Tr(11).i5.v * (Lo(11) - Tr(11).i5.a))
             End If
-            R(0 + 21) = TramoRA
+            R(21) = TramoRA
             TramoRA = 0
             StartPoint += 150
         End If
@@ -220,7 +220,7 @@ Module GraphicE
         If Tramos = 1 And VDerecho Then
             TramoRA = R(1)
             TramoRB = R(11)
-            R(0 + 21) = 0
+            R(21) = 0
             CargaLeft = 0
             Dim n As Integer = Tr(11).i1.GetUpperBound(0)
             If n > 0 Then
@@ -228,32 +228,32 @@ Module GraphicE
                     ' The ratio is above 1 here, so the right share exceeds the load and the left
                     ' share goes negative.
                     DrawCargaTramo(Tr(11).i1(m).v & " t . " & Tr(11).i1(m).a & " m", Lo(1) & " m", Tr(11).i1(m).v, (Tr(11).i1(m).a + Lo(1)) / Lo(1))
-                    R(0 + 21) = R(0 + 21) + Tr(11).i1(m).v
+                    R(21) = R(21) + Tr(11).i1(m).v
                 Next
             End If
             If Tr(11).i2.v > 0 Then
                 DrawCargaTramo(Tr(11).i2.v & " t/m . " & Lo(11) & " m . " & (Lo(11) / 2) & " m", Lo(1) & " m", Tr(11).i2.v * Lo(11), ((Lo(11) / 2) + Lo(1)) / Lo(1))
-                R(0 + 21) = R(0 + 21) + (Tr(11).i2.v * Lo(11))
+                R(21) = R(21) + (Tr(11).i2.v * Lo(11))
             End If
             If Tr(11).i3.v > 0 Then
                 DrawCargaTramo(Tr(11).i3.v & " t/m . " & Tr(11).i3.a & " m . " & (Tr(11).i3.a / 2) & " m", Lo(1) & " m", Tr(11).i3.v * Tr(11).i3.a, ((Tr(11).i3.a / 2) + Lo(1)) / Lo(1))
-                R(0 + 21) = R(0 + 21) + (Tr(11).i3.v * Tr(11).i3.a)
+                R(21) = R(21) + (Tr(11).i3.v * Tr(11).i3.a)
             End If
             n = Tr(11).i4.GetUpperBound(0)
             If n > 0 Then
                 For m As Integer = 1 To n
                     DrawCargaTramo(Tr(11).i4(m).v & " t/m . " & (Tr(11).i4(m).b - Tr(11).i4(m).a) & " m . " & (Tr(11).i4(m).a + ((Tr(11).i4(m).b - Tr(11).i4(m).a) / 2)) & " m", Lo(1) & " m", Tr(11).i4(m).v * (Tr(11).i4(m).b - Tr(11).i4(m).a), (((Tr(11).i4(m).a + ((Tr(11).i4(m).b - Tr(11).i4(m).a) / 2)) + Lo(1)) / Lo(1)))
-                    R(0 + 21) = R(0 + 21) + Tr(11).i4(m).v * (Tr(11).i4(m).b - Tr(11).i4(m).a)
+                    R(21) = R(21) + Tr(11).i4(m).v * (Tr(11).i4(m).b - Tr(11).i4(m).a)
                 Next
             End If
             If Tr(11).i5.v > 0 Then
                 DrawCargaTramo(Tr(11).i5.v & " t/m . " & (Lo(11) - Tr(11).i5.a) & " m . " & (((Lo(11) - Tr(11).i5.a) / 2) + Tr(11).i5.a) & " m", Lo(1) & " m", Tr(11).i5.v * (Lo(11) - Tr(11).i5.a), (((((Lo(11) - Tr(11).i5.a) / 2) + Tr(11).i5.a) + Lo(1)) / Lo(1)))
-                R(0 + 21) = R(0 + 21) + (Tr(11).i5.v * (Lo(11) - Tr(11).i5.a))
+                R(21) = R(21) + (Tr(11).i5.v * (Lo(11) - Tr(11).i5.a))
             End If
             R(1) = TramoRA
             ' Same split as on the left: R(11) keeps only the extra over the cantilever total, and
             ' R(21) is added back when drawn.
-            R(11) = TramoRB - R(0 + 21)
+            R(11) = TramoRB - R(21)
             TramoRA = 0
             TramoRB = 0
         End If
@@ -370,7 +370,7 @@ Module GraphicE
             g.DrawLine(BlackPen, xh, GraphicHeight - 26 - h3, xh, GraphicHeight)
             Dim r2 As New RectangleF(xh, GraphicHeight - 26 - h3, 70, 25)
             If VDerecho And Tramos = 1 Then
-                RB = R(t + 10) + R(0 + 21)
+                RB = R(t + 10) + R(21)
             Else
                 RB = R(t + 10)
             End If
@@ -391,11 +391,11 @@ Module GraphicE
             xd = StartPoint + (Tramos * 250 - 7)
             g.DrawLine(BlackPen, xd + 70 + 7, GraphicHeight - 26 - h3, xd + 70 + 7, GraphicHeight)
             Dim r2 As New RectangleF(xd + 7, GraphicHeight - 26 - h3, 70, 25)
-            g.DrawString(R(0 + 21) & " t", Font2, BlackBrush, r2, Formato)
+            g.DrawString(R(21) & " t", Font2, BlackBrush, r2, Formato)
             g.DrawLine(BlackPen, xd + 70 + 7 - 70 - 70, GraphicHeight - 26, xd + 70 + 7, GraphicHeight - 26)
             Dim rc As New RectangleF(xd + 7 - 70, GraphicHeight - 26, 140, 25)
             r2 = rc
-            g.DrawString((R(Tramos + 10) + R(0 + 21)) & " t", Font2, BlackBrush, r2, Formato)
+            g.DrawString((R(Tramos + 10) + R(21)) & " t", Font2, BlackBrush, r2, Formato)
         Else
             xd = StartPoint + (Tramos * 250 - 14)
         End If
