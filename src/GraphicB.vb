@@ -31,7 +31,7 @@ Module GraphicB
 
         ' One 160 px column per span with its two end moments.
         W = Tramos * 160
-        Dim bm As Object = New Bitmap(W, 53)
+        Dim bm As New Bitmap(W, 53)
         g = Graphics.FromImage(bm)
         For t = 1 To Tramos
             g.DrawLine(BlackPen, t * 160 - 1, 0, t * 160 - 1, 53)

@@ -26,7 +26,7 @@ Module GraphicC
 
         Dim I, W, H As Integer
 
-        Dim NewImage
+        Dim NewImage As Bitmap
 
         ' Width is 160 px per span plus 30 px for each pinned end span. For example, 3 spans with
         ' the left end pinned gives 510 px.
@@ -73,7 +73,7 @@ Module GraphicC
     End Sub
 
     Sub DrawTramoApoyadoEmpotrado(ByVal i As Integer, ByVal l As Integer)
-        Dim NewImagen As Object, g2 As Graphics
+        Dim NewImagen As Bitmap, g2 As Graphics
         NewImagen = New Bitmap(190, 53)
         g2 = Graphics.FromImage(NewImagen)
         g2.DrawLine(BlackPen, 189, 0, 189, 53)
@@ -101,7 +101,7 @@ Module GraphicC
     End Sub
 
     Sub DrawTramoEmpotradoEmpotrado(ByVal i As Integer, ByVal l As Integer)
-        Dim NewImagen As Object, g2 As Graphics
+        Dim NewImagen As Bitmap, g2 As Graphics
         NewImagen = New Bitmap(160, 53)
         g2 = Graphics.FromImage(NewImagen)
         g2.DrawLine(BlackPen, 159, 0, 159, 53)

@@ -56,7 +56,7 @@ Module GraphicD
         ' SetTableDSize replays the whole balancing without drawing, so the bitmap can be made
         ' tall enough before it exists. It also writes MnF and MI, which the passes below read.
         SetTableDSize()
-        Dim bm As Object = New Bitmap(TableDWidth, TableDHeight)
+        Dim bm As New Bitmap(TableDWidth, TableDHeight)
 
         g = Graphics.FromImage(bm)
         g.DrawString("K", Font1, BlackBrush, 13, 24)
@@ -324,14 +324,14 @@ Module GraphicD
         FormResultados.PictureBox5.Image = bm
 
     End Sub
-    Private Sub DrawString(ByVal n1 As Object, ByVal n2 As Object, ByVal n3 As Object, ByVal n4 As Object, ByVal t As Object, ByVal a As Object)
+    Private Sub DrawString(ByVal n1 As Integer, ByVal n2 As Integer, ByVal n3 As Integer, ByVal n4 As Integer, ByVal t As String, ByVal a As StringFormat)
         g.DrawString(t, Font2, BlackBrush, New RectangleF(n1, n2, n3, n4), a)
 
     End Sub
 
     Private Sub DrawTableAC()
 
-        Dim bm As Object = New Bitmap(121, 106)
+        Dim bm As New Bitmap(121, 106)
 
         Dim gr As Graphics = Graphics.FromImage(bm)
         gr.FillRectangle(WhiteBrush, Rect(7))
@@ -365,7 +365,7 @@ Module GraphicD
     '---------------------------------------------------
     Private Sub DrawTableAB()
         '---------------------------------------------------
-        Dim bm As Object = New Bitmap(121, 64)
+        Dim bm As New Bitmap(121, 64)
 
         Dim gr As Graphics = Graphics.FromImage(bm)
         gr.FillRectangle(WhiteBrush, Rect(0))
@@ -388,7 +388,7 @@ Module GraphicD
     '---------------------------------------------------
     Private Sub DrawTableAD()
         '---------------------------------------------------
-        Dim bm As Object = New Bitmap(121, 106)
+        Dim bm As New Bitmap(121, 106)
 
         Dim gr As Graphics = Graphics.FromImage(bm)
         gr.FillRectangle(WhiteBrush, Rect(12))

@@ -74,7 +74,7 @@ Module GraphicE
         GraphicHeight += 21 + 25
         If Tramos > 1 Then GraphicHeight += 41 + 25
 
-        Dim bm As Object = New Bitmap(GraphicWidth, GraphicHeight)
+        Dim bm As New Bitmap(GraphicWidth, GraphicHeight)
         g = Graphics.FromImage(bm)
 
         Dim StartPoint As Integer = 0
@@ -443,7 +443,7 @@ Module GraphicE
     ''' </summary>
     Public Sub DrawCargaNegativos(ByVal Text1 As String, ByVal Text2 As String, ByVal RA As Decimal)
 
-        Dim bm As Object = New Bitmap(250, 40)
+        Dim bm As New Bitmap(250, 40)
         Dim gr As Graphics = Graphics.FromImage(bm)
 
         gr.DrawLine(BlackPen, 57, 20, 193, 20)
@@ -464,7 +464,7 @@ Module GraphicE
 
     Public Sub DrawCargaTramo(ByVal Text1 As String, ByVal Text2 As String, ByVal Q As Decimal, ByVal vRB As Decimal)
 
-        Dim bm As Object = New Bitmap(250, 40)
+        Dim bm As New Bitmap(250, 40)
         Dim gr As Graphics = Graphics.FromImage(bm)
 
         gr.DrawLine(BlackPen, 57, 20, 193, 20)
@@ -495,7 +495,7 @@ Module GraphicE
     End Sub
     Public Sub DrawCargaVIzquierdo(ByVal Text1 As String, ByVal vRA As Decimal)
 
-        Dim bm As Object = New Bitmap(150, 40)
+        Dim bm As New Bitmap(150, 40)
         Dim gr As Graphics = Graphics.FromImage(bm)
 
         gr.DrawLine(BlackPen, 0, 0, 0, 40)
@@ -517,7 +517,7 @@ Module GraphicE
     End Sub
     Public Sub DrawCargaVDerecho(ByVal Text1 As String, ByVal vRA As Decimal)
 
-        Dim bm As Object = New Bitmap(150, 40)
+        Dim bm As New Bitmap(150, 40)
         Dim gr As Graphics = Graphics.FromImage(bm)
 
         gr.DrawLine(BlackPen, 0, 0, 0, 40)

@@ -10,7 +10,7 @@ Module GraphicF
         ' One 20-pixel text row per span 1..Tramos.
         GraphicHeight = Tramos * 20
         Dim Spi As Boolean
-        Dim b As Object = New Bitmap(GraphicWidth, GraphicHeight)
+        Dim b As New Bitmap(GraphicWidth, GraphicHeight)
         g = Graphics.FromImage(b)
         Dim i As Integer
         Dim j, k, l As Integer
@@ -252,7 +252,7 @@ Module GraphicF
             End If
         Next
         ' White becomes transparent, so only the text shows over the picture box.
-        Call b.MakeTransparent(WhiteColor)
+        b.MakeTransparent(WhiteColor)
         g.Dispose()
         FormResultados.PictureBox6.Image = b
     End Sub
