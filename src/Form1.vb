@@ -252,8 +252,7 @@ Public Class Form1
             Dim Tramo2 As Group = Tabla1.Controls(x + 1)
             If Tramo1.Controls.Count > 0 Then 'aqui chequeo si el tramo tiene items, cargas
                 For y As Integer = 0 To Tramo1.Controls.Count - 1
-                    Dim nItem As New Item
-                    nItem = Tramo1.Controls(0)
+                    Dim nItem As Item = Tramo1.Controls(0)
                     Tramo2.Controls.Add(nItem)
                 Next
             End If
@@ -536,7 +535,7 @@ Public Class Form1
                         If Len(Archivo) <> x Then
                             SelTramo = Tabla1.PtD
                             cNum = x
-                            If Len(Archivo) <> x Then Cargar_items(Archivo)
+                            Cargar_items(Archivo)
                         End If
 
                     End If

@@ -5,8 +5,6 @@ Imports System.ComponentModel
 Imports System.Drawing.Imaging
 Public Class Form2
 
-    Private n1, n2 As Integer
-
     ' EVENTOS DE CARGA
     Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim i As Integer
@@ -101,9 +99,9 @@ Public Class Form2
     ''' Función que prepara las cargas de cálculo para cada una de las vigas
     ''' </summary>
     Private Sub SetCargas()
-        Dim Index As Integer, Grp As Group, Itm As Item
-        Dim i1, n1, Cont, i2, i3, i4, i5, n4, i6 As Integer
-        Dim Igual, Larga As Boolean
+        Dim Grp As Group, Itm As Item
+        Dim i1, n1, Cont, i2, i3, i5, n4 As Integer
+        Dim Igual As Boolean
         Dim Lx, Ly As Decimal
         Dim z() As Decimal, t() As StructureC, t1() As StructureC
         For i1 = 0 To 11

@@ -1,7 +1,6 @@
 Module GraphicC
     Dim g As Graphics
     Dim Rect1, Rect2, Rect3, Rect4, Rect5, Rect6, Rect7, Rect8, Rect9, Rect10, Rect11, Rect12, Rect13, Rect14 As RectangleF
-    Dim FormatI As New StringFormat
 
     Sub DrawMe()
 
@@ -20,9 +19,6 @@ Module GraphicC
         Rect12 = New RectangleF(77, 27, 40, 16)
         Rect13 = New RectangleF(47, 9, 40, 16)
         Rect14 = New RectangleF(47, 27, 40, 16)
-
-        FormatI.Alignment = StringAlignment.Near
-        FormatI.LineAlignment = StringAlignment.Center
 
         Dim I, W, H As Integer
 

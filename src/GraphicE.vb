@@ -334,8 +334,7 @@ Module GraphicE
             Dim rc As New RectangleF(80, GraphicHeight - 26 - h3, 70, 25)
             g.DrawString(R(0) & " t", Font2, BlackBrush, rc, Formato)
             g.DrawLine(BlackPen, xh, GraphicHeight - 26, xh + 70 + 70, GraphicHeight - 26)
-            Dim r2 As New RectangleF(80, GraphicHeight - 26, 140, 25)
-            rc = r2
+            rc = New RectangleF(80, GraphicHeight - 26, 140, 25)
             g.DrawString((R(0) + R(1)) & " t", Font2, BlackBrush, rc, Formato)
         Else
             xd = 0
@@ -393,8 +392,7 @@ Module GraphicE
             Dim r2 As New RectangleF(xd + 7, GraphicHeight - 26 - h3, 70, 25)
             g.DrawString(R(21) & " t", Font2, BlackBrush, r2, Formato)
             g.DrawLine(BlackPen, xd + 70 + 7 - 70 - 70, GraphicHeight - 26, xd + 70 + 7, GraphicHeight - 26)
-            Dim rc As New RectangleF(xd + 7 - 70, GraphicHeight - 26, 140, 25)
-            r2 = rc
+            r2 = New RectangleF(xd + 7 - 70, GraphicHeight - 26, 140, 25)
             g.DrawString((R(Tramos + 10) + R(21)) & " t", Font2, BlackBrush, r2, Formato)
         Else
             xd = StartPoint + (Tramos * 250 - 14)

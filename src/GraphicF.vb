@@ -1,5 +1,3 @@
-Imports System.Drawing.Imaging
-
 Module GraphicF
     Dim g As System.Drawing.Graphics
     Dim GraphicWidth As Integer

@@ -188,7 +188,6 @@ Module GraphicG
         Next X
         g.Dispose()
         FormResultados.PictureBox7.Image = imgMapaBits
-        Return
     End Sub
 
     ''' <summary>
