@@ -26,7 +26,7 @@ Public Class Form1
         InitializeComponent()
     End Sub
 
-#Region " Varibles "
+#Region " Variables "
     ''' <summary>
     ''' x and y are form-wide, and most handlers reuse them as loop counters or scratch values, so a
     ''' handler that calls another must not rely on x afterwards.
@@ -151,8 +151,8 @@ Public Class Form1
     ' -------------------------------------------------------------------------------
     ' ----------------------------------------------------------------------------------
     Private Sub BtnEliminarTramo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnEliminarTramo.Click
-        Dim SelItem As Item
-        Dim cP, cQ, Tabindex, count As Integer
+        Dim Carga As Item
+        Dim cP, cQ, Numero, count As Integer
         ' Needs at least two spans. Lengths after the removed span shift down one place, and the
         ' freed tenth slot goes back to 1.
         If Tramos > 1 Then
@@ -164,8 +164,8 @@ Public Class Form1
 
             ' Counts the Q and P loads on the span being removed, so that later loads can be
             ' renumbered without gaps.
-            For Each SelItem In Tabla1.Controls(count + 1).Controls()
-                If SelItem.Name.Chars(0) = "Q" Then cQ += 1 Else cP += 1
+            For Each Carga In Tabla1.Controls(count + 1).Controls()
+                If Carga.Name.Chars(0) = "Q" Then cQ += 1 Else cP += 1
             Next
 
             If count < 9 Then
@@ -179,10 +179,10 @@ Public Class Form1
                         ' Example: if the removed span had two Q loads, Q5 on the next span
                         ' becomes Q3.
                         For y = SigTramo.Controls.Count - 1 To 0 Step -1 'voy llevando el cargaIndex de SigTramo a Tramo
-                            Tabindex = Microsoft.VisualBasic.Right(SigTramo.Controls(0).Name, Len(SigTramo.Controls(0).Name) - 1)
+                            Numero = Microsoft.VisualBasic.Right(SigTramo.Controls(0).Name, Len(SigTramo.Controls(0).Name) - 1)
                             Select Case SigTramo.Controls(0).Name.Chars(0)
-                                Case "Q" : SigTramo.Controls(0).Name = "Q" & Tabindex - cQ
-                                Case "P" : SigTramo.Controls(0).Name = "P" & Tabindex - cP
+                                Case "Q" : SigTramo.Controls(0).Name = "Q" & Numero - cQ
+                                Case "P" : SigTramo.Controls(0).Name = "P" & Numero - cP
                             End Select
                             SigTramo.Controls(0).Refresh()
                             Tramo.Controls.Add(SigTramo.Controls(0))
@@ -194,13 +194,13 @@ Public Class Form1
             ' Right cantilever loads come after every span, so their names shift by the same
             ' counts.
             If VDerecho Then
-                For Each SelItem In Tabla1.PtD.Controls
-                    Tabindex = Microsoft.VisualBasic.Right(SelItem.Name, Len(SelItem.Name) - 1)
-                    Select Case SelItem.Name.Chars(0)
-                        Case "Q" : SelItem.Name = "Q" & Tabindex - cQ
-                        Case "P" : SelItem.Name = "P" & Tabindex - cP
+                For Each Carga In Tabla1.PtD.Controls
+                    Numero = Microsoft.VisualBasic.Right(Carga.Name, Len(Carga.Name) - 1)
+                    Select Case Carga.Name.Chars(0)
+                        Case "Q" : Carga.Name = "Q" & Numero - cQ
+                        Case "P" : Carga.Name = "P" & Numero - cP
                     End Select
-                    SelItem.Refresh()
+                    Carga.Refresh()
                 Next
             End If
 
@@ -222,7 +222,7 @@ Public Class Form1
             BtnEliminarTramo_Click(sender, e)
         End If
     End Sub
-    Private Sub ChangeListBox1SlectedIndex()
+    Private Sub ChangeListBox1SelectedIndex()
         x = Me.ListBox1.SelectedIndex + 1
         TextBox1.Text = Lo(x) & " m"
         SelectTramo(x, 0)
@@ -231,7 +231,7 @@ Public Class Form1
         'si el textbox no esta rellenado, change no modifica nada
 
         If InStr(TextBox1.Text, "m") > 0 Then
-            ChangeListBox1SlectedIndex()
+            ChangeListBox1SelectedIndex()
         End If
     End Sub
     Private Sub ListBox1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.DoubleClick
@@ -328,9 +328,9 @@ Public Class Form1
     ''' False pushes the first button, "Repartida", and widens ToolBar2 to four buttons; True pushes
     ''' "Concentrada" and leaves two.
     ''' </summary>
-    Private Sub ChangeToolBar1ButtonPushed(ByVal Index As Boolean)
+    Private Sub ChangeToolBar1ButtonPushed(ByVal Concentrada As Boolean)
         Me.Label3.Focus()
-        Select Case Index
+        Select Case Concentrada
             Case False
                 Me.ToolBar1.Buttons(0).Pushed = True
                 Me.ToolBar1.Buttons(1).Pushed = False
@@ -429,13 +429,13 @@ Public Class Form1
         Dim aux, selector, x, CargaIndex As Integer
         Dim Filename, Str, Archivo As String
 
-        ' The settings file holds three lines: the open folder, the save folder and a third value.
-        ' All three are written back after a successful open or save.
+        ' The settings file holds three lines: the open folder, the save folder and the export
+        ' folder. All three are written back after a successful open or save.
         Dim srr As New StreamReader(CrossMatter.SettingsFile)
 
         Dim dirOpen As String = srr.ReadLine
         Dim dirSave As String = srr.ReadLine
-        Dim BackUp As String = srr.ReadLine
+        Dim dirExport As String = srr.ReadLine
 
         srr.Close()
 
@@ -633,7 +633,7 @@ Public Class Form1
             Archivo = Filename.Substring(0, Filename.LastIndexOf(Path.DirectorySeparatorChar))
             If selector = 1 Then dirOpen = Archivo Else : dirSave = Archivo
             Dim swr2 As New StreamWriter(CrossMatter.SettingsFile)
-            swr2.Write(dirOpen & vbCrLf & dirSave & vbCrLf & BackUp)
+            swr2.Write(dirOpen & vbCrLf & dirSave & vbCrLf & dirExport)
             swr2.Close()
         End If
         Exit Sub

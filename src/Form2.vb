@@ -457,12 +457,12 @@ eti:            Next
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         Dim FichExc As New SaveFileDialog, Sr As StreamReader
-        Dim At, Ab, Dir As String, Formato As System.Drawing.Imaging.ImageFormat
+        Dim dirOpen, dirSave, Dir As String, Formato As System.Drawing.Imaging.ImageFormat
         Dim i As Integer
         'Leemos archivo de ruta
         Sr = New StreamReader(SettingsFile)
-        At = Sr.ReadLine
-        Ab = Sr.ReadLine
+        dirOpen = Sr.ReadLine
+        dirSave = Sr.ReadLine
         With FichExc
             .InitialDirectory = Sr.ReadLine
             .Filter = "Mapa de bits de 24 bits (*.bmp,*.dib)|*.bmp|PNG (*.png)|*.png|GIF (*.gif)|*.gif|JPEG (*.jpg,*.jpeg,*.jpe,*.jfif)|*.jpeg|TIFF (*.tif,*.tiff)|*.tiff"
@@ -507,7 +507,7 @@ eti:            Next
             Dir = Dir.Substring(0, Dir.LastIndexOf(Path.DirectorySeparatorChar))
             Dim Sw As StreamWriter = New StreamWriter(SettingsFile)
             Try
-                Sw.Write(At & vbCrLf & Ab & vbCrLf & Dir)
+                Sw.Write(dirOpen & vbCrLf & dirSave & vbCrLf & Dir)
             Finally
                 Sw.Close()
             End Try
@@ -558,7 +558,7 @@ eti:            Next
         FormResumen.Close()
     End Sub
 
-    Private Sub MixedContros_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel1.MouseDown, PictureBox1.MouseDown, PictureBox2.MouseDown, PictureBox3.MouseDown, PictureBox4.MouseDown, PictureBox5.MouseDown, PictureBox6.MouseDown, PictureBox7.MouseDown, MyBase.MouseDown
+    Private Sub MixedControls_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel1.MouseDown, PictureBox1.MouseDown, PictureBox2.MouseDown, PictureBox3.MouseDown, PictureBox4.MouseDown, PictureBox5.MouseDown, PictureBox6.MouseDown, PictureBox7.MouseDown, MyBase.MouseDown
         ' Any click on the panel or a diagram calls Label1.Focus, the same call Enter and Escape
         ' make in the scale boxes.
         Label1.Focus()
