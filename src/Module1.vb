@@ -137,15 +137,15 @@ Module Module1
     ''' then optionally 'a' and a distance, with 'b' and a second distance for index 4. With L = 6,
     ''' "Q42a1b2" gives v = 2, a = 1, b = 2 and c = 3.
     ''' </summary>
-    Public Sub Cargar_items(ByVal i As String)
+    Public Sub Cargar_items(ByVal Texto As String)
         Dim L As Decimal = Lo(SelTramo.TabIndex)
-        Dim cak As String = i.Chars(cNum)
+        Dim Caracter As String = Texto.Chars(cNum)
         ' Reading stops at the first load not introduced by Q or P, such as one after a 't' or
         ' 'v'.
-        While cak = "Q" Or cak = "P"
-            Dim cakD As String
+        While Caracter = "Q" Or Caracter = "P"
+            Dim Cifras As String
             Dim ItemD As New Item()
-            If cak = "Q" Then
+            If Caracter = "Q" Then
                 Q = Q + 1
                 ItemD.Name = "Q" & Q
             Else
@@ -153,40 +153,40 @@ Module Module1
                 ItemD.Name = "P" & P
             End If
 
-            cak = i.Chars(cNum + 1) : ItemD.CargaIndex = CByte(cak)
-            cakD = "" : cNum += 2 : cak = i.Chars(cNum)
-            While cak <> "t" And cak <> "P" And cak <> "Q" And cak <> "a" And cak <> "v"
-                cakD += cak : cNum += 1
-                If i.Length = cNum Then Exit While
-                cak = i.Chars(cNum)
+            Caracter = Texto.Chars(cNum + 1) : ItemD.CargaIndex = CByte(Caracter)
+            Cifras = "" : cNum += 2 : Caracter = Texto.Chars(cNum)
+            While Caracter <> "t" And Caracter <> "P" And Caracter <> "Q" And Caracter <> "a" And Caracter <> "v"
+                Cifras += Caracter : cNum += 1
+                If Texto.Length = cNum Then Exit While
+                Caracter = Texto.Chars(cNum)
             End While
-            ItemD.vValue = CDec(cakD)
+            ItemD.vValue = CDec(Cifras)
 
-            If cak = "a" Then
-                cNum += 1 : cak = i.Chars(cNum) : cakD = ""
+            If Caracter = "a" Then
+                cNum += 1 : Caracter = Texto.Chars(cNum) : Cifras = ""
                 ' For index 4 the text must hold a 'b' after 'a', otherwise Chars runs past the
                 ' end and throws.
                 If ItemD.CargaIndex = 4 Then
-                    While cak <> "b"
-                        cakD += i.Chars(cNum) : cNum += 1 : cak = i.Chars(cNum)
+                    While Caracter <> "b"
+                        Cifras += Texto.Chars(cNum) : cNum += 1 : Caracter = Texto.Chars(cNum)
                     End While
-                    ItemD.aValue = CDec(cakD)
-                    cNum += 1 : cakD = "" : cak = i.Chars(cNum)
-                    While cak <> "t" And cak <> "v" And cak <> "Q" And cak <> "P"
-                        cakD += i.Chars(cNum) : cNum += 1
-                        If i.Length = cNum Then Exit While
-                        cak = i.Chars(cNum)
+                    ItemD.aValue = CDec(Cifras)
+                    cNum += 1 : Cifras = "" : Caracter = Texto.Chars(cNum)
+                    While Caracter <> "t" And Caracter <> "v" And Caracter <> "Q" And Caracter <> "P"
+                        Cifras += Texto.Chars(cNum) : cNum += 1
+                        If Texto.Length = cNum Then Exit While
+                        Caracter = Texto.Chars(cNum)
                     End While
-                    ItemD.bValue = CDec(cakD)
+                    ItemD.bValue = CDec(Cifras)
                     ItemD.cValue = CDec(Format(L - ItemD.aValue - ItemD.bValue, "0.##"))
                 Else
-                    While cak <> "t" And cak <> "v" And cak <> "Q" And cak <> "P"
-                        cakD += cak
+                    While Caracter <> "t" And Caracter <> "v" And Caracter <> "Q" And Caracter <> "P"
+                        Cifras += Caracter
                         cNum += 1
-                        If i.Length = cNum Then Exit While
-                        cak = i.Chars(cNum)
+                        If Texto.Length = cNum Then Exit While
+                        Caracter = Texto.Chars(cNum)
                     End While
-                    ItemD.aValue = CDec(cakD)
+                    ItemD.aValue = CDec(Cifras)
                     ' The rest of the span is derived and rounded to two decimals; for example, L
                     ' = 5 and a = 1.25 give b = 3.75.
                     ItemD.bValue = CDec(Format(L - ItemD.aValue, "0.##"))

@@ -55,11 +55,11 @@ Public Class Tabla
 
     Public Sub DeleteSelectedItem()
         Dim Y, k As Integer
-        Dim Q, NombreQ As String
+        Dim Nombre, Letra As String
         k = SelTramo.Controls.IndexOf(SelItem)
         ' The load's letter is read before removal so the later renumbering still knows which
         ' series to shift.
-        NombreQ = SelTramo.Controls(k).Name.Chars(0)
+        Letra = SelTramo.Controls(k).Name.Chars(0)
         SelTramo.Controls.Remove(SelItem)
         ' A group never shrinks below 50, the height it has with no loads.
         If SelTramo.Height > 50 Then SelTramo.Height -= 50
@@ -69,9 +69,9 @@ Public Class Tabla
         Next
         Display()
         For X = k To SelTramo.Controls.Count - 1
-            Q = SelTramo.Controls(X).Name
-            If Q.Chars(0) = NombreQ Then
-                SelTramo.Controls(X).Name = Q.Chars(0) & CDbl(Microsoft.VisualBasic.Right(Q, Len(Q) - 1)) - 1
+            Nombre = SelTramo.Controls(X).Name
+            If Nombre.Chars(0) = Letra Then
+                SelTramo.Controls(X).Name = Nombre.Chars(0) & CDbl(Microsoft.VisualBasic.Right(Nombre, Len(Nombre) - 1)) - 1
                 SelTramo.Controls(X).Refresh()
             End If
         Next
@@ -79,10 +79,10 @@ Public Class Tabla
         ' Loads in later groups, up to Ptd, move down one number to close the gap.
         For X = SelTramo.TabIndex + 1 To 11
             For Y = Controls(X).Controls.Count - 1 To 0 Step -1
-                Q = Controls(X).Controls(Y).Name
-                If Q.Chars(0) = NombreQ Then
-                    Q = Microsoft.VisualBasic.Right(Q, Len(Q) - 1)
-                    Controls(X).Controls(Y).Name = NombreQ & CDbl(Q) - 1
+                Nombre = Controls(X).Controls(Y).Name
+                If Nombre.Chars(0) = Letra Then
+                    Nombre = Microsoft.VisualBasic.Right(Nombre, Len(Nombre) - 1)
+                    Controls(X).Controls(Y).Name = Letra & CDbl(Nombre) - 1
                     Controls(X).Controls(Y).Refresh()
                 End If
             Next
@@ -103,53 +103,53 @@ Public Class Tabla
 
     Public Sub AddItem(ByVal i As Integer)
         Dim Ii As Integer
-        Dim Y As New Item
-        Dim I0t As Decimal
+        Dim NuevoItem As New Item
+        Dim L As Decimal
         Dim E As Item
-        Dim Q As String
+        Dim Letra As String
 
         Select Case i
             Case 0, 1
-                Q = "P"
+                Letra = "P"
             Case Else
-                Q = "Q"
+                Letra = "Q"
         End Select
 
         ' The new number is one past every load with the same letter up to this span, e.g. two
         ' earlier P loads give "P3".
         For X = 0 To SelTramo.TabIndex
             For Each E In Controls(X).Controls
-                If E.Name.Chars(0) = Q Then Ii += 1
+                If E.Name.Chars(0) = Letra Then Ii += 1
             Next
         Next
         Ii += 1
 
-        Y.Name = Q & Ii
-        Y.CargaIndex = i
+        NuevoItem.Name = Letra & Ii
+        NuevoItem.CargaIndex = i
 
-        Y.vValue = 2
+        NuevoItem.vValue = 2
 
-        I0t = Lo(SelTramo.TabIndex)
+        L = Lo(SelTramo.TabIndex)
         ' With span length 5: a is 2 and b is 3.
-        If i = 1 Or i = 3 Or i = 5 Then Y.aValue = Format(I0t / 2.5, "0.##") : Y.bValue = Format(I0t - Y.aValue, "0.##")
+        If i = 1 Or i = 3 Or i = 5 Then NuevoItem.aValue = Format(L / 2.5, "0.##") : NuevoItem.bValue = Format(L - NuevoItem.aValue, "0.##")
         If i = 4 Then
             ' With span length 5: a is 1.43, b is 1.67 and c is 1.9.
-            Y.aValue = Format(I0t / 3.5, "0.##")
-            Y.bValue = Format(I0t / 3, "0.##")
-            Y.cValue = Format(I0t - Y.aValue - Y.bValue, "0.##")
+            NuevoItem.aValue = Format(L / 3.5, "0.##")
+            NuevoItem.bValue = Format(L / 3, "0.##")
+            NuevoItem.cValue = Format(L - NuevoItem.aValue - NuevoItem.bValue, "0.##")
         End If
-        SelTramo.Controls.Add(Y)
+        SelTramo.Controls.Add(NuevoItem)
         For X = SelTramo.TabIndex + 1 To 11
             For Each E In Controls(X).Controls
-                If E.Name.Chars(0) = Q Then
+                If E.Name.Chars(0) = Letra Then
                     Ii += 1
-                    E.Name = Q & Ii
+                    E.Name = Letra & Ii
                     E.Refresh()
                 End If
             Next
         Next
 
-        If Q = "Q" Then
+        If Letra = "Q" Then
             ' Moves each P load to the end so Q loads come first; the new Q load ends the loop.
             For Each E In SelTramo.Controls
                 If E.Name.Chars(0) = "P" Then
@@ -169,7 +169,7 @@ Public Class Tabla
         SelTramo.Height = Ii * 50
         SelTramo.Refresh()
 
-        SelectItem(Y)
+        SelectItem(NuevoItem)
         Display()
     End Sub
 
