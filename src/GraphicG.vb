@@ -27,29 +27,29 @@ Module GraphicG
 
             ' The two extra slots close the outline back along the beam line, from the right end
             ' of the span to its left end.
-            Dim pointf(Spr(X).GetUpperBound(0) + 2) As Point 'Array donde guardamos los puntos de la recta donde se acumulan los puntoss Spline.
+            Dim Puntos(Spr(X).GetUpperBound(0) + 2) As Point 'Array donde guardamos los puntos de la recta donde se acumulan los puntoss Spline.
             For y = 0 To Spr(X).GetUpperBound(0)
-                pointf(y).X = P(X) + Spr(X)(y).a * EscL
+                Puntos(y).X = P(X) + Spr(X)(y).a * EscL
                 ' Screen Y grows downward, so positive shear is plotted above the beam line t1.
-                pointf(y).Y = t1 - Spr(X)(y).v * EscF
+                Puntos(y).Y = t1 - Spr(X)(y).v * EscF
             Next y
 
             '// Fijamos los puntos extremos.
             If X = 11 Then '// Tramo derecho.
-                pointf(pointf.Length - 1).X = P(X + 1)
-                pointf(pointf.Length - 1).Y = t1
-                pointf(pointf.Length - 2).X = P(X)
-                pointf(pointf.Length - 2).Y = t1
+                Puntos(Puntos.Length - 1).X = P(X + 1)
+                Puntos(Puntos.Length - 1).Y = t1
+                Puntos(Puntos.Length - 2).X = P(X)
+                Puntos(Puntos.Length - 2).Y = t1
             Else
-                pointf(Spr(X).GetUpperBound(0) + 1).X = P(X + 1)
-                pointf(Spr(X).GetUpperBound(0) + 1).Y = t1
-                pointf(Spr(X).GetUpperBound(0) + 2).X = P(X)
-                pointf(Spr(X).GetUpperBound(0) + 2).Y = t1
+                Puntos(Spr(X).GetUpperBound(0) + 1).X = P(X + 1)
+                Puntos(Spr(X).GetUpperBound(0) + 1).Y = t1
+                Puntos(Spr(X).GetUpperBound(0) + 2).X = P(X)
+                Puntos(Spr(X).GetUpperBound(0) + 2).Y = t1
             End If
 
             '//Dibujamos el relleno.
-            g.FillPolygon(CyanBrush, pointf)
-            g.DrawPolygon(CyanPen, pointf)
+            g.FillPolygon(CyanBrush, Puntos)
+            g.DrawPolygon(CyanPen, Puntos)
 
             '// Mostramos el valor de  V.
             For y = 0 To Spr(X).GetUpperBound(0)
@@ -58,45 +58,45 @@ Module GraphicG
                 ' values are labelled only on inner spans.
                 If Spr(X)(y).v < 0 Then '// Si V es menor que cero.
                     If X = 0 Then '// VAo.
-                        g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, pointf(y).X + 5, pointf(y).Y - 12)
+                        g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, Puntos(y).X + 5, Puntos(y).Y - 12)
                     Else '// /V0.
-                        g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, New RectangleF(pointf(y).X - 125, pointf(y).Y - 10, 120, 10), FormatD)
+                        g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, New RectangleF(Puntos(y).X - 125, Puntos(y).Y - 10, 120, 10), FormatD)
                     End If
                 ElseIf Spr(X)(y).v > 0 Then '// Si V es Mayor que cero.
                     If X = 11 Then '// /V0.
-                        g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, New RectangleF(pointf(y).X - 125, pointf(y).Y - 10, 120, 10), FormatD)
+                        g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, New RectangleF(Puntos(y).X - 125, Puntos(y).Y - 10, 120, 10), FormatD)
                     Else '// VAo.
-                        g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, pointf(y).X + 5, pointf(y).Y - 12)
+                        g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, Puntos(y).X + 5, Puntos(y).Y - 12)
                     End If
                 ElseIf X > 0 And X < 11 Then
-                    g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, New RectangleF(pointf(y).X - 125, pointf(y).Y - 10, 120, 10), FormatD)
+                    g.DrawString(Spr(X)(y).v & " t", Font2, BlackBrush, New RectangleF(Puntos(y).X - 125, Puntos(y).Y - 10, 120, 10), FormatD)
                 End If
             Next y
 
             '//Dibujamos los puntos de la Spline, teniendo en cuenta que cada Spline tiene varios puntos.
-            For y = 1 To pointf.GetUpperBound(0) - 3
+            For y = 1 To Puntos.GetUpperBound(0) - 3
                 '// Puntos Spline.
-                Dim PointPoint(3) As Point
+                Dim Rombo(3) As Point
                 ' The loop skips the first and last spline points and the two closing points. Each
                 ' marker is a 4 px diamond.
-                With PointPoint(0)
-                    .X = pointf(y).X - 2
-                    .Y = pointf(y).Y
+                With Rombo(0)
+                    .X = Puntos(y).X - 2
+                    .Y = Puntos(y).Y
                 End With
-                With PointPoint(1)
-                    .X = pointf(y).X
-                    .Y = pointf(y).Y - 2
+                With Rombo(1)
+                    .X = Puntos(y).X
+                    .Y = Puntos(y).Y - 2
                 End With
-                With PointPoint(2)
-                    .X = pointf(y).X + 2
-                    .Y = pointf(y).Y
+                With Rombo(2)
+                    .X = Puntos(y).X + 2
+                    .Y = Puntos(y).Y
                 End With
-                With PointPoint(3)
-                    .X = pointf(y).X
-                    .Y = pointf(y).Y + 2
+                With Rombo(3)
+                    .X = Puntos(y).X
+                    .Y = Puntos(y).Y + 2
                 End With
-                g.FillPolygon(BlackBrush, PointPoint)
-                g.DrawPolygon(BlackPen, PointPoint)
+                g.FillPolygon(BlackBrush, Rombo)
+                g.DrawPolygon(BlackPen, Rombo)
             Next y
 
             '//Dibujamos los rectangulos de momento.
@@ -112,21 +112,21 @@ Module GraphicG
                     Else
                         Vy = t1 - Spr(X)(y).v * EscF
                     End If
-                    Dim PointPoint(2) As Point
-                    With PointPoint(0)
+                    Dim Flecha(2) As Point
+                    With Flecha(0)
                         .X = P(X) + Spr(X)(y).a * EscL
                         .Y = Vy
                     End With
-                    With PointPoint(1)
+                    With Flecha(1)
                         .X = P(X) + Spr(X)(y).a * EscL - 2
                         .Y = Vy - 13
                     End With
-                    With PointPoint(2)
+                    With Flecha(2)
                         .X = P(X) + Spr(X)(y).a * EscL + 2
                         .Y = Vy - 13
                     End With
-                    g.DrawPolygon(VioletPen, PointPoint)
-                    g.FillPolygon(VioletBrush, PointPoint)
+                    g.DrawPolygon(VioletPen, Flecha)
+                    g.FillPolygon(VioletBrush, Flecha)
                 End If
             Next y
         Next X
